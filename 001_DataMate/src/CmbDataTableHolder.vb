@@ -1,0 +1,11 @@
+Friend Class CmbDataTableHolder
+    Friend TableName As String
+    Friend TblColSchema As DataTable
+
+    ''' <summary>
+    ''' A combo box shows ToString, so the list displays TableName.
+    ''' </summary>
+    Public Overrides Function ToString() As String
+        Return TableName
+    End Function
+End Class

@@ -1,0 +1,16 @@
+using System;
+
+namespace SqlWeb
+{
+	/// <summary>
+	/// Exception raised when communication with the server fails.
+	/// </summary>
+	public class ConnectionException : Exception
+	{
+		/// <summary>
+		/// Holds the error code; HTTP status values are cast into it directly.
+		/// </summary>
+		private ConnectErrorEnum m_eError;
+		public ConnectErrorEnum Error { get { return m_eError; } }
+	}
+}
