@@ -4,7 +4,7 @@ Friend Module Program
 
     '---------------------------------------------------------------------------
     <STAThread()> _
-    Private Sub Main()
+    Sub Main()
         '--------------------------------------------------------------------------
 		Try
 			' An initialization failure is only shown. The application still starts.

@@ -49,6 +49,22 @@ namespace SqlWeb
 		private static string m_sSessionCookieTmp = null;
 	#endregion
 
+	/// <summary>
+	/// Starts with the default timeout and an unset port. The key goes to the license provider;
+	/// without a license that it accepts, the connection runs in demo mode.
+	/// </summary>
+	public Connection(string sLicenseKey)
+	{
+		LicenseKey = sLicenseKey;
+		m_nPort = -1;
+		m_nTimeout = DEF_TIMEOUT;
+		try
+		{
+			m_license = LicenseManager.Validate(typeof(Connection), this);
+		}
+		catch {}
+	}
+
 	#region Public Properties
 	/// <summary>
 	/// Gets/Sets the host name to use, without the "http://" prefix

@@ -12,5 +12,15 @@ namespace SqlWeb
 		/// </summary>
 		private ConnectErrorEnum m_eError;
 		public ConnectErrorEnum Error { get { return m_eError; } }
+
+		public ConnectionException(ConnectErrorEnum eError, string sMessage) : base(sMessage)
+		{
+			m_eError = eError;
+		}
+
+		public ConnectionException(ConnectErrorEnum eError, string sMessage, Exception inner) : base(sMessage, inner)
+		{
+			m_eError = eError;
+		}
 	}
 }

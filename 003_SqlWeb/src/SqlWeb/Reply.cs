@@ -10,7 +10,7 @@ namespace SqlWeb
         /// <summary>
         /// Internal error list to be filled in Post()
         /// </summary>
-        private List<DbError> _errors;
+        private List<DbError> _errors = new List<DbError>();
         /// <summary>
         /// Internal for ReplyType
         /// </summary>
