@@ -126,6 +126,7 @@ Namespace Devart.Data.SQLite
         Inherits DbCommand
 
         Friend ReadOnly Inner As New MonoSqlite.SqliteCommand()
+        Private ReadOnly m_params As New SQLiteParameterCollection()
         Private m_conn As SQLiteConnection
         Private m_sText As String
         Private m_eType As CommandType = CommandType.Text
@@ -223,15 +224,26 @@ Namespace Devart.Data.SQLite
 
         Protected Overrides ReadOnly Property DbParameterCollection() As DbParameterCollection
             Get
-                Return Inner.Parameters
+                Return m_params
             End Get
         End Property
 
         Public Shadows ReadOnly Property Parameters() As SQLiteParameterCollection
             Get
-                Return New SQLiteParameterCollection(Inner.Parameters)
+                Return m_params
             End Get
         End Property
+
+        ''' <summary>
+        ''' Hands the parameters, with their types and current values, on to Mono's command.
+        ''' </summary>
+        Private Function Bound() As MonoSqlite.SqliteCommand
+            Inner.Parameters.Clear()
+            For Each p As DbParameter In m_params
+                Inner.Parameters.Add(New MonoSqlite.SqliteParameter(p.ParameterName, p.DbType) With {.Value = p.Value})
+            Next
+            Return Inner
+        End Function
 
         Public Overrides Sub Cancel()
             Inner.Cancel()
@@ -242,11 +254,11 @@ Namespace Devart.Data.SQLite
         End Sub
 
         Public Overrides Function ExecuteNonQuery() As Integer
-            Return Inner.ExecuteNonQuery()
+            Return Bound().ExecuteNonQuery()
         End Function
 
         Public Overrides Function ExecuteScalar() As Object
-            Return Inner.ExecuteScalar()
+            Return Bound().ExecuteScalar()
         End Function
 
         Public Shadows Function ExecuteReader() As SQLiteDataReader
@@ -254,7 +266,7 @@ Namespace Devart.Data.SQLite
         End Function
 
         Public Shadows Function ExecuteReader(ByVal behavior As CommandBehavior) As SQLiteDataReader
-            Return New SQLiteDataReader(Inner.ExecuteReader(behavior))
+            Return New SQLiteDataReader(Bound().ExecuteReader(behavior))
         End Function
 
         Protected Overrides Function ExecuteDbDataReader(ByVal behavior As CommandBehavior) As DbDataReader
@@ -262,20 +274,127 @@ Namespace Devart.Data.SQLite
         End Function
 
         Protected Overrides Function CreateDbParameter() As DbParameter
-            Return Inner.CreateParameter()
+            Return New SQLiteParameter()
         End Function
     End Class
 
+    ''' <summary>
+    ''' Holds a command's parameters; the command binds them to Mono's statement when it runs.
+    ''' </summary>
     Public Class SQLiteParameterCollection
-        Private ReadOnly m_params As MonoSqlite.SqliteParameterCollection
+        Inherits DbParameterCollection
 
-        Friend Sub New(ByVal params As MonoSqlite.SqliteParameterCollection)
-            m_params = params
+        Private ReadOnly m_list As New List(Of DbParameter)
+
+        Public Overloads Function Add(ByVal parameterName As String, ByVal dbType As SQLiteType, ByVal size As Integer) As SQLiteParameter
+            Dim p As New SQLiteParameter()
+            p.ParameterName = parameterName
+            p.DbType = CType(dbType, DbType)
+            p.Size = size
+            m_list.Add(p)
+            Return p
+        End Function
+
+        Public Overrides ReadOnly Property Count() As Integer
+            Get
+                Return m_list.Count
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property SyncRoot() As Object
+            Get
+                Return m_list
+            End Get
+        End Property
+
+        Public Overloads Overrides Function Add(ByVal value As Object) As Integer
+            m_list.Add(DirectCast(value, DbParameter))
+            Return m_list.Count - 1
+        End Function
+
+        Public Overrides Sub AddRange(ByVal values As Array)
+            For Each value As Object In values
+                Add(value)
+            Next
         End Sub
 
-        Public Function Add(ByVal parameterName As String, ByVal dbType As SQLiteType, ByVal size As Integer) As DbParameter
-            Return m_params.Add(parameterName, CType(dbType, DbType), size)
+        Public Overrides Sub Clear()
+            m_list.Clear()
+        End Sub
+
+        Public Overloads Overrides Function Contains(ByVal value As Object) As Boolean
+            Return m_list.Contains(TryCast(value, DbParameter))
         End Function
+
+        Public Overloads Overrides Function Contains(ByVal value As String) As Boolean
+            Return IndexOf(value) >= 0
+        End Function
+
+        Public Overrides Sub CopyTo(ByVal array As Array, ByVal index As Integer)
+            DirectCast(m_list, ICollection).CopyTo(array, index)
+        End Sub
+
+        Public Overrides Function GetEnumerator() As IEnumerator
+            Return m_list.GetEnumerator()
+        End Function
+
+        Public Overloads Overrides Function IndexOf(ByVal value As Object) As Integer
+            Return m_list.IndexOf(TryCast(value, DbParameter))
+        End Function
+
+        Public Overloads Overrides Function IndexOf(ByVal parameterName As String) As Integer
+            Return m_list.FindIndex(Function(p) p.ParameterName = parameterName)
+        End Function
+
+        Public Overrides Sub Insert(ByVal index As Integer, ByVal value As Object)
+            m_list.Insert(index, DirectCast(value, DbParameter))
+        End Sub
+
+        Public Overrides Sub Remove(ByVal value As Object)
+            m_list.Remove(TryCast(value, DbParameter))
+        End Sub
+
+        Public Overloads Overrides Sub RemoveAt(ByVal index As Integer)
+            m_list.RemoveAt(index)
+        End Sub
+
+        Public Overloads Overrides Sub RemoveAt(ByVal parameterName As String)
+            m_list.RemoveAt(IndexOf(parameterName))
+        End Sub
+
+        Protected Overloads Overrides Function GetParameter(ByVal index As Integer) As DbParameter
+            Return m_list(index)
+        End Function
+
+        Protected Overloads Overrides Function GetParameter(ByVal parameterName As String) As DbParameter
+            Return m_list(IndexOf(parameterName))
+        End Function
+
+        Protected Overloads Overrides Sub SetParameter(ByVal index As Integer, ByVal value As DbParameter)
+            m_list(index) = value
+        End Sub
+
+        Protected Overloads Overrides Sub SetParameter(ByVal parameterName As String, ByVal value As DbParameter)
+            m_list(IndexOf(parameterName)) = value
+        End Sub
+    End Class
+
+    Public Class SQLiteParameter
+        Inherits DbParameter
+
+        Public Overrides Property DbType() As DbType = DbType.String
+        Public Overrides Property Direction() As ParameterDirection = ParameterDirection.Input
+        Public Overrides Property IsNullable() As Boolean
+        Public Overrides Property ParameterName() As String
+        Public Overrides Property SourceColumn() As String
+        Public Overrides Property SourceColumnNullMapping() As Boolean
+        Public Overrides Property SourceVersion() As DataRowVersion = DataRowVersion.Current
+        Public Overrides Property Size() As Integer
+        Public Overrides Property Value() As Object
+
+        Public Overrides Sub ResetDbType()
+            DbType = DbType.String
+        End Sub
     End Class
 
     Public Class SQLiteDataAdapter

@@ -20,6 +20,14 @@ Class ConnectionInfo
    Friend Const DEF_TIMEOUT As Integer = 15
 
    ''' <summary>
+   ''' A new entry starts cleared, with ID -1. A Nothing name becomes an empty string.
+   ''' </summary>
+   Friend Sub New(Optional ByVal sConnName As String = Nothing)
+       Me.Clear(False)
+       Me.ConnName = If(sConnName, "")
+   End Sub
+
+   ''' <summary>
    ''' With bKeepId False the ID becomes -1. Every other field goes back to its default: timeout 15,
    ''' SQL Server Compact, UTF-8.
    ''' </summary>

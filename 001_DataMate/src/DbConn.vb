@@ -153,50 +153,50 @@ Friend MustInherit Class DbConn
     Friend Overridable Function GetDbTypeFromFieldType(ByVal sDbType As String) As DbType
         Select Case sDbType.ToUpper()
             Case "BIGINT" : Return DbType.Int64
-            Case "BINARY" : Return DbType.Byte
-            Case "BLOB" : Return DbType.Int32
-            Case "CHAR" : Return DbType.Int32
+            Case "BINARY" : Return DbType.Binary
+            Case "BLOB" : Return DbType.Binary
+            Case "CHAR" : Return DbType.String
             Case "CHARACTER" : Return DbType.String
             Case "CLOB" : Return DbType.String
-            Case "DATE" : Return DbType.String
-            Case "DATETIME" : Return DbType.String
-            Case "DATETIME_INTERVAL_CODE" : Return DbType.String
-            Case "DECIMAL" : Return DbType.String
-            Case "DOUBLE PRECISION" : Return DbType.String
+            Case "DATE" : Return DbType.DateTime
+            Case "DATETIME" : Return DbType.DateTime
+            Case "DATETIME_INTERVAL_CODE" : Return DbType.Int16
+            Case "DECIMAL" : Return DbType.Decimal
+            Case "DOUBLE PRECISION" : Return DbType.Double
             Case "FLOAT" : Return DbType.Double
-            Case "GUID" : Return DbType.Single
-            Case "INTEGER" : Return DbType.Single
-            Case "MONEY" : Return DbType.Boolean
-            Case "NCHAR" : Return DbType.Boolean
-            Case "NTEXT" : Return DbType.Boolean
-            Case "NUMERIC" : Return DbType.Boolean
-            Case "NVARCHAR" : Return DbType.Boolean
-            Case "NVARCHARMAX" : Return DbType.Decimal
-            Case "NVARCHARN" : Return DbType.Decimal
-            Case "NVARCHAR()" : Return DbType.Decimal
+            Case "GUID" : Return DbType.Guid
+            Case "INTEGER" : Return DbType.Int32
+            Case "MONEY" : Return DbType.Decimal
+            Case "NCHAR" : Return DbType.String
+            Case "NTEXT" : Return DbType.String
+            Case "NUMERIC" : Return DbType.Decimal
+            Case "NVARCHAR" : Return DbType.String
+            Case "NVARCHARMAX" : Return DbType.String
+            Case "NVARCHARN" : Return DbType.String
+            Case "NVARCHAR()" : Return DbType.String
             Case "NUMBER" : Return DbType.Decimal
-            Case "REAL" : Return DbType.Decimal
+            Case "REAL" : Return DbType.Single
             Case "SMALLDATETIME" : Return DbType.DateTime
-            Case "SMALLINT" : Return DbType.DateTime
-            Case "SMALLMONEY" : Return DbType.DateTime
-            Case "TEXT" : Return DbType.DateTime
-            Case "TIME" : Return DbType.Binary
-            Case "TIMESTAMP" : Return DbType.Binary
-            Case "TINYINT" : Return DbType.Binary
-            Case "UNIQUEIDENTIFIER" : Return DbType.Binary
-            Case "VARCHAR" : Return DbType.Binary
-            Case "VARCHARMAX" : Return DbType.Binary
-            Case "VARCHARN" : Return DbType.Guid
-            Case "VARCHAR()" : Return DbType.Guid
+            Case "SMALLINT" : Return DbType.Int16
+            Case "SMALLMONEY" : Return DbType.Decimal
+            Case "TEXT" : Return DbType.String
+            Case "TIME" : Return DbType.DateTime
+            Case "TIMESTAMP" : Return DbType.DateTime
+            Case "TINYINT" : Return DbType.Byte
+            Case "UNIQUEIDENTIFIER" : Return DbType.Guid
+            Case "VARCHAR" : Return DbType.String
+            Case "VARCHARMAX" : Return DbType.String
+            Case "VARCHARN" : Return DbType.String
+            Case "VARCHAR()" : Return DbType.String
             Case "NCHARN" : Return DbType.String
             Case "NCHAR()" : Return DbType.String
             Case "CHARN" : Return DbType.String
             Case "CHAR()" : Return DbType.String
             Case "SHORT" : Return DbType.Int16
             Case "INT64" : Return DbType.Int64
-            Case "CURRENCY" : Return DbType.String
-            Case "LOGICAL" : Return DbType.DateTime
-            Case "LOGICAL1" : Return DbType.DateTime
+            Case "CURRENCY" : Return DbType.Decimal
+            Case "LOGICAL" : Return DbType.Boolean
+            Case "LOGICAL1" : Return DbType.Boolean
 
             Case Else
                 Return DbType.String
@@ -210,50 +210,50 @@ Friend MustInherit Class DbConn
     Friend Overridable Function GetTypeFromFieldType(ByVal sDbType As String) As System.Type
         Select Case sDbType.ToUpper()
             Case "BIGINT" : Return GetType(Int64)
-            Case "BINARY" : Return GetType(Byte)
-            Case "BLOB" : Return GetType(Int32)
-            Case "CHAR" : Return GetType(Int32)
+            Case "BINARY" : Return GetType(Byte())
+            Case "BLOB" : Return GetType(Byte())
+            Case "CHAR" : Return GetType(String)
             Case "CHARACTER" : Return GetType(String)
             Case "CLOB" : Return GetType(String)
-            Case "DATE" : Return GetType(String)
-            Case "DATETIME" : Return GetType(String)
-            Case "DATETIME_INTERVAL_CODE" : Return GetType(String)
-            Case "DECIMAL" : Return GetType(String)
-            Case "DOUBLE PRECISION" : Return GetType(String)
+            Case "DATE" : Return GetType(Date)
+            Case "DATETIME" : Return GetType(Date)
+            Case "DATETIME_INTERVAL_CODE" : Return GetType(Int16)
+            Case "DECIMAL" : Return GetType(Decimal)
+            Case "DOUBLE PRECISION" : Return GetType(Double)
             Case "FLOAT" : Return GetType(Double)
-            Case "GUID" : Return GetType(Single)
-            Case "INTEGER" : Return GetType(Single)
-            Case "MONEY" : Return GetType(Boolean)
-            Case "NCHAR" : Return GetType(Boolean)
-            Case "NTEXT" : Return GetType(Boolean)
-            Case "NUMERIC" : Return GetType(Boolean)
-            Case "NVARCHAR" : Return GetType(Boolean)
-            Case "NVARCHARMAX" : Return GetType(Decimal)
-            Case "NVARCHARN" : Return GetType(Decimal)
-            Case "NVARCHAR()" : Return GetType(Decimal)
+            Case "GUID" : Return GetType(Guid)
+            Case "INTEGER" : Return GetType(Int32)
+            Case "MONEY" : Return GetType(Decimal)
+            Case "NCHAR" : Return GetType(String)
+            Case "NTEXT" : Return GetType(String)
+            Case "NUMERIC" : Return GetType(Decimal)
+            Case "NVARCHAR" : Return GetType(String)
+            Case "NVARCHARMAX" : Return GetType(String)
+            Case "NVARCHARN" : Return GetType(String)
+            Case "NVARCHAR()" : Return GetType(String)
             Case "NUMBER" : Return GetType(Decimal)
-            Case "REAL" : Return GetType(Decimal)
+            Case "REAL" : Return GetType(Single)
             Case "SMALLDATETIME" : Return GetType(Date)
-            Case "SMALLINT" : Return GetType(Date)
-            Case "SMALLMONEY" : Return GetType(Date)
-            Case "TEXT" : Return GetType(Date)
-            Case "TIME" : Return GetType(Byte())
-            Case "TIMESTAMP" : Return GetType(Byte())
-            Case "TINYINT" : Return GetType(Byte())
-            Case "UNIQUEIDENTIFIER" : Return GetType(Byte())
-            Case "VARCHAR" : Return GetType(Byte())
-            Case "VARCHARMAX" : Return GetType(Byte())
-            Case "VARCHARN" : Return GetType(Guid)
-            Case "VARCHAR()" : Return GetType(Guid)
+            Case "SMALLINT" : Return GetType(Int16)
+            Case "SMALLMONEY" : Return GetType(Decimal)
+            Case "TEXT" : Return GetType(String)
+            Case "TIME" : Return GetType(Date)
+            Case "TIMESTAMP" : Return GetType(Date)
+            Case "TINYINT" : Return GetType(Byte)
+            Case "UNIQUEIDENTIFIER" : Return GetType(Guid)
+            Case "VARCHAR" : Return GetType(String)
+            Case "VARCHARMAX" : Return GetType(String)
+            Case "VARCHARN" : Return GetType(String)
+            Case "VARCHAR()" : Return GetType(String)
             Case "NCHARN" : Return GetType(String)
             Case "NCHAR()" : Return GetType(String)
             Case "CHARN" : Return GetType(String)
             Case "CHAR()" : Return GetType(String)
             Case "SHORT" : Return GetType(Int16)
             Case "INT64" : Return GetType(Int64)
-            Case "CURRENCY" : Return GetType(String)
-            Case "LOGICAL" : Return GetType(Date)
-            Case "LOGICAL1" : Return GetType(Date)
+            Case "CURRENCY" : Return GetType(Decimal)
+            Case "LOGICAL" : Return GetType(Boolean)
+            Case "LOGICAL1" : Return GetType(Boolean)
 
             Case Else
                 Return GetType(String)

@@ -16,6 +16,8 @@ Partial Class MainFrm
         Me.components = New System.ComponentModel.Container()
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.mnuFile = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuConnect = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuSep1 = New System.Windows.Forms.ToolStripSeparator()
         Me.mnuExit = New System.Windows.Forms.ToolStripMenuItem()
         Me.DbView = New DbView()
         Me.MenuStrip1.SuspendLayout()
@@ -31,9 +33,14 @@ Partial Class MainFrm
         '
         'mnuFile
         '
-        Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuExit})
+        Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuConnect, Me.mnuSep1, Me.mnuExit})
         Me.mnuFile.Name = "mnuFile"
         Me.mnuFile.Text = "&File"
+        '
+        'mnuConnect
+        '
+        Me.mnuConnect.Name = "mnuConnect"
+        Me.mnuConnect.Text = "&Connect..."
         '
         'mnuExit
         '
@@ -66,6 +73,8 @@ Partial Class MainFrm
 
     Private MenuStrip1 As System.Windows.Forms.MenuStrip
     Private mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuConnect As System.Windows.Forms.ToolStripMenuItem
+    Private mnuSep1 As System.Windows.Forms.ToolStripSeparator
     Private WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DbView As DbView
 End Class

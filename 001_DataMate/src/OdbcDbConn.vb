@@ -66,8 +66,8 @@ Class OdbcDbConn
     ''' dataAdapter comes back Nothing, marking the data as read-only.
     ''' </summary>
     Friend Overrides Function EditTable(ByVal sTable As String, ByRef dataAdapter As DbDataAdapter) As DataTable
-        Dim dbCmd As OdbcCommand = New OdbcCommand(sTable, m_cnOdbc)
-        dbCmd.CommandType = CommandType.TableDirect
+        ' OdbcCommand refuses TableDirect, so the whole table is selected by name.
+        Dim dbCmd As OdbcCommand = New OdbcCommand(String.Format(TextRes.SqlGetCols, sTable), m_cnOdbc)
         dataAdapter = New OdbcDataAdapter(dbCmd)
         Dim bUnsupported As Boolean = False
         Try

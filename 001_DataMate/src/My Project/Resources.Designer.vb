@@ -17,15 +17,459 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property CDLG_FLTR_CE() As String
+            Get
+                Return ResourceManager.GetString("CDLG_FLTR_CE")
+            End Get
+        End Property
+
+        Friend ReadOnly Property CDLG_FLTR_SQLITE() As String
+            Get
+                Return ResourceManager.GetString("CDLG_FLTR_SQLITE")
+            End Get
+        End Property
+
+        Friend ReadOnly Property COULD_NOT_CREATE_CMD_BUILDER() As String
+            Get
+                Return ResourceManager.GetString("COULD_NOT_CREATE_CMD_BUILDER")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbBinary() As String
+            Get
+                Return ResourceManager.GetString("DbBinary")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbBoolean() As String
+            Get
+                Return ResourceManager.GetString("DbBoolean")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbChar() As String
+            Get
+                Return ResourceManager.GetString("DbChar")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbDateTime() As String
+            Get
+                Return ResourceManager.GetString("DbDateTime")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbDecimal() As String
+            Get
+                Return ResourceManager.GetString("DbDecimal")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbDouble() As String
+            Get
+                Return ResourceManager.GetString("DbDouble")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbImage() As String
+            Get
+                Return ResourceManager.GetString("DbImage")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbInt16() As String
+            Get
+                Return ResourceManager.GetString("DbInt16")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbInt32() As String
+            Get
+                Return ResourceManager.GetString("DbInt32")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbInt64() As String
+            Get
+                Return ResourceManager.GetString("DbInt64")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbNChar() As String
+            Get
+                Return ResourceManager.GetString("DbNChar")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbNText() As String
+            Get
+                Return ResourceManager.GetString("DbNText")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbNumeric() As String
+            Get
+                Return ResourceManager.GetString("DbNumeric")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbNVarChar() As String
+            Get
+                Return ResourceManager.GetString("DbNVarChar")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbText() As String
+            Get
+                Return ResourceManager.GetString("DbText")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbTinyInt() As String
+            Get
+                Return ResourceManager.GetString("DbTinyInt")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbUniqueIdentifier() As String
+            Get
+                Return ResourceManager.GetString("DbUniqueIdentifier")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbVarBinary() As String
+            Get
+                Return ResourceManager.GetString("DbVarBinary")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbVarChar() As String
+            Get
+                Return ResourceManager.GetString("DbVarChar")
+            End Get
+        End Property
+
+        Friend ReadOnly Property DbVariant() As String
+            Get
+                Return ResourceManager.GetString("DbVariant")
+            End Get
+        End Property
+
+        Friend ReadOnly Property KEY_APP_BASE() As String
+            Get
+                Return ResourceManager.GetString("KEY_APP_BASE")
+            End Get
+        End Property
+
+        Friend ReadOnly Property KEY_CNN() As String
+            Get
+                Return ResourceManager.GetString("KEY_CNN")
+            End Get
+        End Property
+
+        Friend ReadOnly Property Msg_DbNoExist() As String
+            Get
+                Return ResourceManager.GetString("Msg_DbNoExist")
+            End Get
+        End Property
+
         Friend ReadOnly Property NodeConnections() As String
             Get
                 Return ResourceManager.GetString("NodeConnections")
             End Get
         End Property
 
+        Friend ReadOnly Property NodeTables() As String
+            Get
+                Return ResourceManager.GetString("NodeTables")
+            End Get
+        End Property
+
+        Friend ReadOnly Property NodeViews() As String
+            Get
+                Return ResourceManager.GetString("NodeViews")
+            End Get
+        End Property
+
         Friend ReadOnly Property RegDbFile() As String
             Get
                 Return ResourceManager.GetString("RegDbFile")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_StartupDialog() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_StartupDialog")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGPATH_Core() As String
+            Get
+                Return ResourceManager.GetString("REGPATH_Core")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SchemaAllowDBNull() As String
+            Get
+                Return ResourceManager.GetString("SchemaAllowDBNull")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SchemaColumnName() As String
+            Get
+                Return ResourceManager.GetString("SchemaColumnName")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SchemaColumnSize() As String
+            Get
+                Return ResourceManager.GetString("SchemaColumnSize")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SchemaDataType() As String
+            Get
+                Return ResourceManager.GetString("SchemaDataType")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SchemaDataTypeName() As String
+            Get
+                Return ResourceManager.GetString("SchemaDataTypeName")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SchemaIsAutoIncrement() As String
+            Get
+                Return ResourceManager.GetString("SchemaIsAutoIncrement")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SchemaIsIdentity() As String
+            Get
+                Return ResourceManager.GetString("SchemaIsIdentity")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SchemaIsKey() As String
+            Get
+                Return ResourceManager.GetString("SchemaIsKey")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SchemaIsUnique() As String
+            Get
+                Return ResourceManager.GetString("SchemaIsUnique")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SchemaProviderType() As String
+            Get
+                Return ResourceManager.GetString("SchemaProviderType")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SchemaWebColumnName() As String
+            Get
+                Return ResourceManager.GetString("SchemaWebColumnName")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SchemaWebDataType() As String
+            Get
+                Return ResourceManager.GetString("SchemaWebDataType")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SchemaWebFlags() As String
+            Get
+                Return ResourceManager.GetString("SchemaWebFlags")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SchemaWebIsNullable() As String
+            Get
+                Return ResourceManager.GetString("SchemaWebIsNullable")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SchemaWebMaxLength() As String
+            Get
+                Return ResourceManager.GetString("SchemaWebMaxLength")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLITE_AUTOINCREMENT() As String
+            Get
+                Return ResourceManager.GetString("SQLITE_AUTOINCREMENT")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLITE_COMMA() As String
+            Get
+                Return ResourceManager.GetString("SQLITE_COMMA")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLITE_CREATE_TABLE() As String
+            Get
+                Return ResourceManager.GetString("SQLITE_CREATE_TABLE")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLITE_CRLF() As String
+            Get
+                Return ResourceManager.GetString("SQLITE_CRLF")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLITE_GET_COLUMN_SCHEMA() As String
+            Get
+                Return ResourceManager.GetString("SQLITE_GET_COLUMN_SCHEMA")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLITE_GET_TABLE_NAMES() As String
+            Get
+                Return ResourceManager.GetString("SQLITE_GET_TABLE_NAMES")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLITE_GET_VIEW_NAMES() As String
+            Get
+                Return ResourceManager.GetString("SQLITE_GET_VIEW_NAMES")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLITE_INTEGER() As String
+            Get
+                Return ResourceManager.GetString("SQLITE_INTEGER")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLITE_INTEGER_TYPE() As String
+            Get
+                Return ResourceManager.GetString("SQLITE_INTEGER_TYPE")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLITE_NEWLINE() As String
+            Get
+                Return ResourceManager.GetString("SQLITE_NEWLINE")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLITE_NOT_NULL() As String
+            Get
+                Return ResourceManager.GetString("SQLITE_NOT_NULL")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLITE_PAREN() As String
+            Get
+                Return ResourceManager.GetString("SQLITE_PAREN")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLITE_PRIMARY_KEY() As String
+            Get
+                Return ResourceManager.GetString("SQLITE_PRIMARY_KEY")
+            End Get
+        End Property
+
+        Friend ReadOnly Property STR_AskDeleteConn() As String
+            Get
+                Return ResourceManager.GetString("STR_AskDeleteConn")
+            End Get
+        End Property
+
+        Friend ReadOnly Property STR_DeleteConn() As String
+            Get
+                Return ResourceManager.GetString("STR_DeleteConn")
+            End Get
+        End Property
+
+        Friend ReadOnly Property STR_NewConn() As String
+            Get
+                Return ResourceManager.GetString("STR_NewConn")
+            End Get
+        End Property
+
+        Friend ReadOnly Property STR_NoConnName() As String
+            Get
+                Return ResourceManager.GetString("STR_NoConnName")
+            End Get
+        End Property
+
+        Friend ReadOnly Property STR_NoConnStr() As String
+            Get
+                Return ResourceManager.GetString("STR_NoConnStr")
+            End Get
+        End Property
+
+        Friend ReadOnly Property STR_SaveMsg() As String
+            Get
+                Return ResourceManager.GetString("STR_SaveMsg")
+            End Get
+        End Property
+
+        Friend ReadOnly Property STR_WontSaveWarn() As String
+            Get
+                Return ResourceManager.GetString("STR_WontSaveWarn")
+            End Get
+        End Property
+
+        Friend ReadOnly Property table_name() As String
+            Get
+                Return ResourceManager.GetString("table_name")
+            End Get
+        End Property
+
+        Friend ReadOnly Property val_ConnDatabase() As String
+            Get
+                Return ResourceManager.GetString("val_ConnDatabase")
+            End Get
+        End Property
+
+        Friend ReadOnly Property val_ConnDbType() As String
+            Get
+                Return ResourceManager.GetString("val_ConnDbType")
+            End Get
+        End Property
+
+        Friend ReadOnly Property val_ConnInfo() As String
+            Get
+                Return ResourceManager.GetString("val_ConnInfo")
+            End Get
+        End Property
+
+        Friend ReadOnly Property val_ConnPwd() As String
+            Get
+                Return ResourceManager.GetString("val_ConnPwd")
+            End Get
+        End Property
+
+        Friend ReadOnly Property val_ConnServer() As String
+            Get
+                Return ResourceManager.GetString("val_ConnServer")
+            End Get
+        End Property
+
+        Friend ReadOnly Property val_ConnSqliteEnc() As String
+            Get
+                Return ResourceManager.GetString("val_ConnSqliteEnc")
+            End Get
+        End Property
+
+        Friend ReadOnly Property val_ConnTimeout() As String
+            Get
+                Return ResourceManager.GetString("val_ConnTimeout")
+            End Get
+        End Property
+
+        Friend ReadOnly Property val_ConnUser() As String
+            Get
+                Return ResourceManager.GetString("val_ConnUser")
             End Get
         End Property
     End Module
