@@ -1,23 +1,5 @@
 Public Class ConnectTests
 
-    ''' <summary>
-    ''' Opens the main window and connects through its Connect dialog, filled in by fill.
-    ''' </summary>
-    Private Shared Function ConnectThroughDialog(ByVal ui As UiDriver, ByVal main As MainFrm, ByVal fill As Action(Of ConnectFrm)) As TreeNode
-        main.Show()
-        Application.DoEvents()
-        ui.OnShown(Of ConnectFrm)(Sub(dlg)
-                                     fill(dlg)
-                                     UiDriver.Click(dlg, "btnOK")
-                                 End Sub)
-        UiDriver.ClickMenu(main, "mnuConnect")
-        Return main.DbView.GetConnectionsNode().Nodes(main.DbView.GetConnectionsNode().Nodes.Count - 1)
-    End Function
-
-    Private Shared Function ConnOf(ByVal node As TreeNode) As DbConn
-        Return DirectCast(DirectCast(node.Tag, NodeInfo).Tag, DbConn)
-    End Function
-
     <Fact>
     Public Sub SqliteUtf8ShowsTablesAndViewsInTheTree()
         Dim file As String = TestDb.NewPath(".db")

@@ -45,6 +45,19 @@ Friend Class UiDriver
         Next
     End Sub
 
+    ''' <summary>
+    ''' The next file dialog gets fileName typed into its name box and is confirmed.
+    ''' </summary>
+    Friend Sub OnFileDialog(ByVal fileName As String)
+        Dim formType As Type = GetType(CommonDialog).GetNestedType("DialogForm", BindingFlags.NonPublic)
+        m_handlers(formType) = Sub(f)
+                                   Dim dlg As Object = formType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+                                   Dim fields As Func(Of String, Object) = Function(name) GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg)
+                                   DirectCast(fields("fileNameComboBox"), ComboBox).Text = fileName
+                                   DirectCast(fields("openSaveButton"), Button).PerformClick()
+                               End Sub
+    End Sub
+
     Friend Sub Dispose() Implements IDisposable.Dispose
         m_timer.Dispose()
     End Sub
@@ -66,6 +79,13 @@ Friend Class UiDriver
     End Sub
 
     ''' <summary>
+    ''' Presses a shortcut key in the form.
+    ''' </summary>
+    Friend Shared Sub PressKeys(ByVal frm As Form, ByVal keyData As Keys)
+        GetType(Form).GetMethod("ProcessCmdKey", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {New Message(), keyData})
+    End Sub
+
+    ''' <summary>
     ''' Clicks a menu item of the form's main menu, found by name at any depth.
     ''' </summary>
     Friend Shared Sub ClickMenu(ByVal frm As Form, ByVal name As String)
@@ -84,7 +104,8 @@ Friend Class UiDriver
 End Class
 
 ''' <summary>
-''' Database files made for a test, through the program's own SQLite connection.
+''' Database files made for a test, through the program's own SQLite connection, and the main
+''' window connected to them as a user connects it.
 ''' </summary>
 Friend Module TestDb
     Friend Function NewPath(ByVal ext As String) As String
@@ -98,5 +119,38 @@ Friend Module TestDb
             conn.Execute(sql, True)
         Next
         Return conn
+    End Function
+
+    ''' <summary>
+    ''' Opens the main window and connects through its Connect dialog, filled in by fill. Returns
+    ''' the new connection's node.
+    ''' </summary>
+    Friend Function ConnectThroughDialog(ByVal ui As UiDriver, ByVal main As MainFrm, ByVal fill As Action(Of ConnectFrm)) As TreeNode
+        main.Show()
+        Application.DoEvents()
+        ui.OnShown(Of ConnectFrm)(Sub(dlg)
+                                     fill(dlg)
+                                     UiDriver.Click(dlg, "btnOK")
+                                 End Sub)
+        UiDriver.ClickMenu(main, "mnuConnect")
+        Return main.DbView.GetConnectionsNode().Nodes(main.DbView.GetConnectionsNode().Nodes.Count - 1)
+    End Function
+
+    Friend Function ConnectSqlite(ByVal ui As UiDriver, ByVal main As MainFrm, ByVal file As String) As TreeNode
+        Return ConnectThroughDialog(ui, main, Sub(dlg)
+                                                  UiDriver.Check(dlg, "rdbctlSqlite")
+                                                  UiDriver.SetText(dlg, "txtDatabase", file)
+                                              End Sub)
+    End Function
+
+    Friend Function ConnOf(ByVal node As TreeNode) As DbConn
+        Return DirectCast(DirectCast(node.Tag, NodeInfo).Tag, DbConn)
+    End Function
+
+    ''' <summary>
+    ''' The SQL window opened last.
+    ''' </summary>
+    Friend Function LastSqlFrm() As SqlFrm
+        Return Application.OpenForms.OfType(Of SqlFrm)().Last()
     End Function
 End Module

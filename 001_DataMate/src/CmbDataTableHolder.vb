@@ -2,6 +2,10 @@ Friend Class CmbDataTableHolder
     Friend TableName As String
     Friend TblColSchema As DataTable
 
+    Friend Sub New(ByVal sTableName As String)
+        TableName = sTableName
+    End Sub
+
     ''' <summary>
     ''' A combo box shows ToString, so the list displays TableName.
     ''' </summary>

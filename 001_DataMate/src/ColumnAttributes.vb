@@ -17,6 +17,15 @@ Class ColumnAttributes
     Protected _nLength As Integer
     Friend DbTypes() As String ' used to expose metadata to a property grid
 
+    ''' <summary>
+    ''' A new column allows NULLs; dbTypes are the type names its grid offers.
+    ''' </summary>
+    Friend Sub New(ByVal sName As String, ByVal dbTypes() As String)
+        _sColName = sName
+        Me.DbTypes = dbTypes
+        _bAllowNullValue = True
+    End Sub
+
 
     ''' <summary>
     ''' Returns an empty string instead of Nothing, so lists and grids showing this object never get

@@ -17,9 +17,15 @@ Partial Class MainFrm
         Me.MenuStrip1 = New System.Windows.Forms.MenuStrip()
         Me.mnuFile = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuConnect = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuWebConnect = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuSep1 = New System.Windows.Forms.ToolStripSeparator()
         Me.mnuExit = New System.Windows.Forms.ToolStripMenuItem()
         Me.DbView = New DbView()
+        Me.ctxTree = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.mnuSqlWindow = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuImport = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuCopyTable = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ctxTree.SuspendLayout()
         Me.MenuStrip1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -33,7 +39,7 @@ Partial Class MainFrm
         '
         'mnuFile
         '
-        Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuConnect, Me.mnuSep1, Me.mnuExit})
+        Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuConnect, Me.mnuWebConnect, Me.mnuSep1, Me.mnuExit})
         Me.mnuFile.Name = "mnuFile"
         Me.mnuFile.Text = "&File"
         '
@@ -42,6 +48,11 @@ Partial Class MainFrm
         Me.mnuConnect.Name = "mnuConnect"
         Me.mnuConnect.Text = "&Connect..."
         '
+        'mnuWebConnect
+        '
+        Me.mnuWebConnect.Name = "mnuWebConnect"
+        Me.mnuWebConnect.Text = "&Web Connect..."
+        '
         'mnuExit
         '
         Me.mnuExit.Name = "mnuExit"
@@ -49,11 +60,32 @@ Partial Class MainFrm
         '
         'DbView
         '
+        Me.DbView.ContextMenuStrip = Me.ctxTree
         Me.DbView.Dock = System.Windows.Forms.DockStyle.Fill
         Me.DbView.Location = New System.Drawing.Point(0, 24)
         Me.DbView.Name = "DbView"
         Me.DbView.Size = New System.Drawing.Size(384, 537)
         Me.DbView.TabIndex = 1
+        '
+        'ctxTree
+        '
+        Me.ctxTree.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuSqlWindow, Me.mnuImport, Me.mnuCopyTable})
+        Me.ctxTree.Name = "ctxTree"
+        '
+        'mnuSqlWindow
+        '
+        Me.mnuSqlWindow.Name = "mnuSqlWindow"
+        Me.mnuSqlWindow.Text = "&SQL Window"
+        '
+        'mnuImport
+        '
+        Me.mnuImport.Name = "mnuImport"
+        Me.mnuImport.Text = "&Import..."
+        '
+        'mnuCopyTable
+        '
+        Me.mnuCopyTable.Name = "mnuCopyTable"
+        Me.mnuCopyTable.Text = "&Copy Table..."
         '
         'MainFrm
         '
@@ -65,6 +97,7 @@ Partial Class MainFrm
         Me.MainMenuStrip = Me.MenuStrip1
         Me.Name = "MainFrm"
         Me.Text = "DataMate"
+        Me.ctxTree.ResumeLayout(False)
         Me.MenuStrip1.ResumeLayout(False)
         Me.MenuStrip1.PerformLayout()
         Me.ResumeLayout(False)
@@ -74,7 +107,12 @@ Partial Class MainFrm
     Private MenuStrip1 As System.Windows.Forms.MenuStrip
     Private mnuFile As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents mnuConnect As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuWebConnect As System.Windows.Forms.ToolStripMenuItem
     Private mnuSep1 As System.Windows.Forms.ToolStripSeparator
     Private WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DbView As DbView
+    Private WithEvents ctxTree As System.Windows.Forms.ContextMenuStrip
+    Private WithEvents mnuSqlWindow As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuImport As System.Windows.Forms.ToolStripMenuItem
+    Private WithEvents mnuCopyTable As System.Windows.Forms.ToolStripMenuItem
 End Class

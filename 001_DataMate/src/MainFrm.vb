@@ -13,6 +13,7 @@ Public Class MainFrm
 
     Private m_licInfo As New LicenseInfo()
     Private m_bNagged As Boolean
+    Private ReadOnly m_sqlForms As New List(Of SqlFrm)
 
     Public Sub New()
         InitializeComponent()
@@ -58,18 +59,33 @@ Public Class MainFrm
         Catch
             Return
         End Try
-        If val IsNot Nothing AndAlso DirectCast(val, StartupDialog) = StartupDialog.Connection Then
-            Connect()
+        If val IsNot Nothing Then
+            Select Case DirectCast(val, StartupDialog)
+                Case StartupDialog.Connection
+                    Connect()
+                Case StartupDialog.WebConnection
+                    WebConnect()
+            End Select
         End If
     End Sub
 
     ''' <summary>
-    ''' Opens the Connect dialog; the connection it opens joins the tree.
+    ''' Opens the Connect dialog; the connection it opens joins the tree and gets a SQL window.
     ''' </summary>
     Private Sub Connect()
         Dim dlg As New ConnectFrm()
         If dlg.ShowDialog(Me) = DialogResult.OK Then
             AddConnection(dlg.DbConn)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The same for the Web Connect dialog.
+    ''' </summary>
+    Private Sub WebConnect()
+        Dim dlg As New WebConnectFrm()
+        If dlg.ShowDialog(Me) = DialogResult.OK Then
+            AddConnection(dlg.WebConn)
         End If
     End Sub
 
@@ -79,6 +95,88 @@ Public Class MainFrm
         Catch ex As Exception
             MessageBox.Show(Me, ex.Message, Nothing, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
+        OpenSqlFrm(conn)
+    End Sub
+
+    ''' <summary>
+    ''' Opens a SQL window on the connection; the window is kept until it closes.
+    ''' </summary>
+    Private Function OpenSqlFrm(ByVal conn As DbConn) As SqlFrm
+        Dim frm As New SqlFrm(conn)
+        m_sqlForms.Add(frm)
+        frm.SetTitle("")
+        frm.Show()
+        Return frm
+    End Function
+
+    Friend Sub SqlFormClosed(ByVal frm As SqlFrm)
+        m_sqlForms.Remove(frm)
+    End Sub
+
+    ''' <summary>
+    ''' The connection that a node of the tree belongs to.
+    ''' </summary>
+    Private Shared Function ConnOfNode(ByVal node As TreeNode) As DbConn
+        Do While DirectCast(node.Tag, NodeInfo).NodeType <> NodeType.Connection
+            node = node.Parent
+        Loop
+        Return DirectCast(DirectCast(node.Tag, NodeInfo).Tag, DbConn)
+    End Function
+
+    Private Shared Function TypeOfNode(ByVal node As TreeNode) As NodeType
+        Return If(node Is Nothing, NodeType.None, DirectCast(node.Tag, NodeInfo).NodeType)
+    End Function
+
+    ''' <summary>
+    ''' A right click selects the node, so the context menu acts on it.
+    ''' </summary>
+    Private Sub DbView_NodeMouseClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs) Handles DbView.NodeMouseClick
+        DbView.SelectedNode = e.Node
+    End Sub
+
+    ''' <summary>
+    ''' A double click on a table opens it in a SQL window.
+    ''' </summary>
+    Private Sub DbView_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs) Handles DbView.NodeMouseDoubleClick
+        If TypeOfNode(e.Node) = NodeType.Table Then
+            OpenSqlFrm(ConnOfNode(e.Node)).ExecuteCmd(e.Node.Text, CommandType.TableDirect, True)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The SQL window and the import act on the connection of the selected node, the table copy on
+    ''' a selected table.
+    ''' </summary>
+    Private Sub ctxTree_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ctxTree.Opening
+        Dim eType As NodeType = TypeOfNode(DbView.SelectedNode)
+        mnuSqlWindow.Enabled = eType > NodeType.Connections
+        mnuImport.Enabled = eType > NodeType.Connections
+        mnuCopyTable.Enabled = eType = NodeType.Table
+    End Sub
+
+    Private Sub mnuSqlWindow_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSqlWindow.Click
+        OpenSqlFrm(ConnOfNode(DbView.SelectedNode))
+    End Sub
+
+    Private Sub mnuImport_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuImport.Click
+        Dim w As New ImportWizard.ImportWizard(ConnOfNode(DbView.SelectedNode))
+        w.ShowDialog(Me)
+    End Sub
+
+    ''' <summary>
+    ''' Copies the whole selected table, with the column schema its node holds.
+    ''' </summary>
+    Private Sub mnuCopyTable_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuCopyTable.Click
+        Dim node As TreeNode = DbView.SelectedNode
+        Dim connDst As DbConn = SelectConnectionDlg.PickDestination(Me)
+        If connDst IsNot Nothing Then
+            Dim w As New CopyTableWizard.CopyTableWizard(ConnOfNode(node), node.Text, connDst, Nothing, DirectCast(DirectCast(node.Tag, NodeInfo).Tag, DataTable))
+            w.ShowDialog(Me)
+        End If
+    End Sub
+
+    Private Sub mnuWebConnect_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuWebConnect.Click
+        WebConnect()
     End Sub
 
     Private Sub mnuConnect_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuConnect.Click

@@ -296,6 +296,7 @@ Partial Class SqlFrm
         Me.MenuItemCopyTable.Name = "MenuItemCopyTable"
         Me.MenuItemCopyTable.Size = New System.Drawing.Size(240, 24)
         Me.MenuItemCopyTable.Text = "Copy to table..."
+        AddHandler Me.MenuItemCopyTable.Click, AddressOf Me.MenuItemCopyTable_Click
         '
         'MenuItemCopy
         '

@@ -103,7 +103,7 @@ Public Class SqlFrm
             Dim sk As New AcceleratorKey(keyData)
 
             If Accelerators.ContainsKey(sk) Then
-                key = CType(Accelerators(keyData), AcceleratorAction)
+                key = CType(Accelerators(sk), AcceleratorAction)
 
                 Select Case key
 
@@ -264,7 +264,9 @@ Public Class SqlFrm
                     grid.Rows.RemoveRange(N, c - N)
                 End If
 
-            ElseIf Me.DbConn.ConnectionType = DataMate.DbConnectionType.SqlWeb Then
+            End If
+            ' More rows stay on the server while the connection says so, licensed or not.
+            If Me.DbConn.ConnectionType = DataMate.DbConnectionType.SqlWeb Then
                 ' A SqlWeb connection type is taken to mean the connection is a WebDbConn.
                 Dim webConn As WebDbConn = TryCast(Me.DbConn, WebDbConn)
                 btnMoreRows.Enabled = webConn.HasMoreRows
@@ -1088,26 +1090,9 @@ Public Class SqlFrm
     ''' connection is used.
     ''' </summary>
     Private Sub MenuItemCopyTable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim qry1 As TreeNode = MainFrm.TheAppWnd.DbView.GetConnectionsNode()
-        Dim connDst As DbConn = Nothing
-        Dim nCount As Integer = qry1.Nodes.Count
-        If nCount > 1 Then
-
-            Dim connList As New List(Of DbConn)(nCount)
-            Dim conNode As TreeNode
-            For Each conNode In qry1.Nodes
-                connList.Add(TryCast(TryCast(conNode.Tag, NodeInfo).Tag, DbConn))
-            Next conNode
-
-            Dim dlg As New SelectConnectionDlg
-            dlg.DbConns = connList
-            If dlg.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then
-                Return
-            End If
-
-            connDst = dlg.SelectedConn
-        Else
-            connDst = TryCast(TryCast(qry1.Nodes(0).Tag, NodeInfo).Tag, DbConn)
+        Dim connDst As DbConn = SelectConnectionDlg.PickDestination(Me)
+        If connDst Is Nothing Then
+            Return
         End If
 
         Dim w1 As New DataMate.CopyTableWizard.CopyTableWizard(Me.DbConn, Nothing, connDst, Nothing, dt)

@@ -53,4 +53,12 @@ Friend NotInheritable Class TextRes
     Friend Const ErrOleDbUpdatableTableUnsupported As String = ErrCegUpdatableTableUnsupported
     Friend Const ErrExcelUpdatableTableUnsupported As String = ErrCegUpdatableTableUnsupported
     Friend Const ErrSqlUpdatableTableUnsupported As String = ErrCegUpdatableTableUnsupported
+
+    ''' <summary>
+    ''' Property names of the column attributes that the property grids compare with.
+    ''' </summary>
+    Friend Const Name As String = "Name"
+    Friend Const Format As String = "FixedLength"
+    Friend Const NewColName As String = "Name"
+    Friend Const NewColType As String = "DbType"
 End Class

@@ -20,6 +20,12 @@ Namespace CopyTableWizard
 
 #End Region
 
+		Friend Sub New(ByVal src As DbConn, ByVal dst As DbConn)
+			InitializeComponent()
+			_SrcDb = src
+			_TrgDb = dst
+		End Sub
+
 
 #Region " CopyTableStep1_ShowStep "
 
@@ -44,6 +50,7 @@ Namespace CopyTableWizard
 						For Each col As DataColumn In dt.Columns
 							ColAttr = New CopyTableColumnAttributes(Nothing, _SrcDb.GetDbTypes())
 							ColAttr.Name = col.ColumnName
+							ColAttr.Import = True
 							Me.ListBoxLeft.Items.Add(ColAttr)
 						Next
 					Else

@@ -17,6 +17,12 @@ Namespace CopyTableWizard
 		Friend CreateTableSql As String
 		
 		Friend SetIdentityInsertOn As Boolean
+
+		Friend Sub New(ByVal src As DbConn, ByVal dst As DbConn)
+			InitializeComponent()
+			mSrcConn = src
+			mDstConn = dst
+		End Sub
 		
 		Private Sub CopyTableStep2_ShowStep(ByVal sender As Object, ByVal e As ShowStepEventArgs)
 			Dim lWizard As CopyTableWizard = DirectCast(Wizard, CopyTableWizard)
@@ -43,6 +49,8 @@ Namespace CopyTableWizard
 		Private Sub CopyTableStep2_ValidateStep(ByVal sender As Object, ByVal e As CancelEventArgs)
 			Try
 				Me.DstTableName = Me.cmbDstTable.Text.Trim
+				' The columns go on in the order that Move Up and Move Down gave them.
+				Me.ImportCols = Me.listImportCols.Items.Cast(Of ColumnAttributes)().ToList()
 				If Me.DstTableName.Length = 0 Then Throw New Exception(My.Resources.DstTableNameReq)
 				Dim lColAttr As CopyTableColumnAttributes
 				For Each ColAttr As ColumnAttributes In Me.ImportCols

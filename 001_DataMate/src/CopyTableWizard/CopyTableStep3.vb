@@ -7,6 +7,12 @@ Namespace CopyTableWizard
         Private SrcDbConn As DbConn, DstDbConn As DbConn
         Private Step1 As CopyTableStep1, Step2 As CopyTableStep2
 
+        Friend Sub New(ByVal src As DbConn, ByVal dst As DbConn)
+            InitializeComponent()
+            SrcDbConn = src
+            DstDbConn = dst
+        End Sub
+
         Private Sub OnShowStep(ByVal sender As Object, ByVal e As TSWizards.ShowStepEventArgs)
             ' OnFinish and CopyTableData use the Step2 reference set here.
             Step1 = DirectCast(Wizard.GetStep(Global.DataMate.My.Resources.English.Strings.COPYTABLESTEP1_NAME), CopyTableStep1)
@@ -102,7 +108,8 @@ Namespace CopyTableWizard
                         colNames.Append(Global.DataMate.My.Resources.English.Strings.COLUMN_LIST_SEPARATOR)
                     End If
                     colNames.Append("["c)
-                    colNames.Append(col.Name)
+                    ' A column mapped in step 2 goes into the target column it was mapped to.
+                    colNames.Append(If(col.EditableCopy Is Nothing, col.Name, col.EditableCopy.Name))
                     colNames.Append("]"c)
 
                     If params.Length > 0 Then
@@ -181,17 +188,17 @@ Namespace CopyTableWizard
                                 ' spaces turned into underscores. For example, "Order Date"
                                 ' becomes "@Order_Date".
                                 p.ParameterName = String.Format("@{0}", col.Name.Replace(" "c, "_"c))
-                                DstDbConn.SetupDbParameter(p, col)
+                                DstDbConn.SetupDbParameter(p, If(col.EditableCopy, col))
                             Else
                                 p = .Item(dstParamIdx)
                             End If
 
                             Dim t As System.Data.DbType = p.DbType
 
-                            ' The source value is read by its position in cols, while dstParamIdx
-                            ' counts only imported columns. That keeps it in step with the
-                            ' parameter order GetInsertSql writes.
-                            p.Value = dr(srcColIdx)
+                            ' The source value is read by the column's name in the source table,
+                            ' while dstParamIdx counts only imported columns. That keeps it in step
+                            ' with the parameter order GetInsertSql writes.
+                            p.Value = dr(col.Name)
 
                             If rowIdx = 0 Then .Add(p)
                             dstParamIdx += 1

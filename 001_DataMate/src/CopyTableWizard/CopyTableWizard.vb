@@ -15,6 +15,19 @@ Public Class CopyTableWizard
     Friend TblSchema As DataTable
 
     ''' <summary>
+    ''' srcTable Nothing copies the result table tblSchema; a table name copies that table, whose
+    ''' column schema tblSchema holds or step 1 reads. dstTable is the target to select first.
+    ''' </summary>
+    Friend Sub New(ByVal src As DbConn, ByVal srcTable As String, ByVal dst As DbConn, ByVal dstTable As String, ByVal tblSchema As DataTable)
+        InitializeComponent()
+        SrcConn = src
+        SrcTable = srcTable
+        DstConn = dst
+        DstTable = dstTable
+        Me.TblSchema = tblSchema
+    End Sub
+
+    ''' <summary>
     ''' Runs on LoadSteps. SrcConn and DstConn must be set before then, because all three steps get
     ''' the same two objects. The first step's name must equal FirstStepName.
     ''' </summary>
@@ -32,6 +45,13 @@ Public Class CopyTableWizard
 
 End Class
 
+''' <summary>
+''' The wizard's step keys, the values of My.Resources.CopyTblStepNName.
+''' </summary>
+Friend NotInheritable Class WizardSteps
+    Friend Const Step1 As String = "Step1"
+End Class
+
 #Region "Derived class for defaults"
 
 ''' <summary>
@@ -46,6 +66,10 @@ End Class
     Friend AvailableCols() As ColumnAttributes
 
     Private ___Import As Boolean
+
+    Friend Sub New(ByVal sName As String, ByVal dbTypes() As String)
+        MyBase.New(sName, dbTypes)
+    End Sub
 
     Friend Sub InternalClone()
         ' This is a shallow copy, so the AvailableCols and DbTypes arrays are shared with the

@@ -8,6 +8,11 @@ Friend Class ExportColumnAttributesReadOnlyPD
 
     Private _step1 As ExportStep1
 
+    Friend Sub New(ByVal pd As System.ComponentModel.PropertyDescriptor, ByVal step1 As ExportStep1)
+        MyBase.New(pd)
+        _step1 = step1
+    End Sub
+
     '--------------------------------------------------------
     Public Overrides ReadOnly Property IsReadOnly() As Boolean
         '--------------------------------------------------------

@@ -107,6 +107,7 @@ Partial Class ExportStep1
         Me.radioButton9.TabIndex = 8
         Me.radioButton9.Text = UiStrings.RadioButton9Text
         Me.radioButton9.UseVisualStyleBackColor = True
+        AddHandler radioButton9.CheckedChanged, AddressOf radioButton9_CheckedChanged
         '
         'radioButton8
         '
@@ -163,6 +164,7 @@ Partial Class ExportStep1
         Me.radioButton6.TabIndex = 8
         Me.radioButton6.Text = UiStrings.RadioButton6Text
         Me.radioButton6.UseVisualStyleBackColor = True
+        AddHandler radioButton6.CheckedChanged, AddressOf radioButton6_CheckedChanged
         '
         'radioButton5
         '

@@ -12,6 +12,11 @@ Friend Class ExportStep1
 
     Private dt As DataTable
 
+    Friend Sub New(ByVal dt As DataTable)
+        InitializeComponent()
+        Me.dt = dt
+    End Sub
+
     Private Sub ExportStep1_ShowStep(sender As Object, e As TSWizards.ShowStepEventArgs)
         ' Fills the code-page box with the system ANSI code page whenever the step is shown.
         Me.numTextBox1.Text = System.Text.Encoding.Default.CodePage.ToString()
@@ -22,7 +27,7 @@ Friend Class ExportStep1
             Me.FileName = Me.textBox2.Text.Trim()
             If (Me.FileName.Length = 0) Then _
                 Throw New Exception(UiStrings.FileNameRequiredMessage)
-            Me.FileType = If(Me.radioButton11.Checked, FileTypeEnum.DelimitedFile, FileTypeEnum.FixedWidth)
+            Me.FileType = If(Me.radioButton11.Checked, FileTypeEnum.Delimited, FileTypeEnum.FixedLength)
             If (Me.radioButton3.Checked) Then
                 Me.ColumnQuoted = False
                 Me.QuoteChar = ""
@@ -50,7 +55,7 @@ Friend Class ExportStep1
                 Me.DelimChar = delim
             End If
             ' When none of the four named encodings is checked, the code-page option is taken.
-            Me.Encoding = If(Me.radioButton10.Checked, EncodingEnum.ANSI, If(Me.radioButton1.Checked, EncodingEnum.Unicode, If(Me.radioButton12.Checked, EncodingEnum.UTF8, If(Me.radioButton13.Checked, EncodingEnum.BigEndianUnicode, EncodingEnum.CodePage))))
+            Me.Encoding = If(Me.radioButton10.Checked, EncodingEnum.ASCII, If(Me.radioButton1.Checked, EncodingEnum.UTF16, If(Me.radioButton12.Checked, EncodingEnum.UTF8, If(Me.radioButton13.Checked, EncodingEnum.UTF16BE, EncodingEnum.CodePage))))
             Me.WriteBOM = Me.checkBox2.Checked
             ' CodePage holds the system ANSI code page unless the code-page option is chosen, so
             ' it is never left at zero.
@@ -88,6 +93,17 @@ Friend Class ExportStep1
         Dim delimited As Boolean = Me.radioButton11.Checked
         Me.groupBox2.Enabled = delimited
         Me.groupBox1.Enabled = delimited
+    End Sub
+
+    ''' <summary>
+    ''' The "Other" boxes take a character only while their option is chosen.
+    ''' </summary>
+    Private Sub radioButton6_CheckedChanged(sender As Object, e As System.EventArgs)
+        Me.textBox3.Enabled = Me.radioButton6.Checked
+    End Sub
+
+    Private Sub radioButton9_CheckedChanged(sender As Object, e As System.EventArgs)
+        Me.textBox4.Enabled = Me.radioButton9.Checked
     End Sub
 
     Private Sub radioButton16_CheckedChanged(sender As Object, e As System.EventArgs)

@@ -14,6 +14,11 @@ Friend Class ExportStep2
     Private _dt As DataTable
     Private _prevStep As ExportStep1
 
+    Friend Sub New(ByVal dt As DataTable)
+        InitializeComponent()
+        _dt = dt
+    End Sub
+
     Private Sub ExportStep2_ShowStep(ByVal sender As Object, ByVal e As TSWizards.ShowStepEventArgs)
         Try
             ' Fetched on every show. Each new column keeps this reference for its property grid.
@@ -77,7 +82,7 @@ Friend Class ExportStep2
 
 #Region "Move Cols Up/Down"
 
-    Private Sub btnColDown_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnColDown_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnColDown.Click
         ' With multiple selection, SelectedIndex is the first selected item, so only that one
         ' moves.
         Dim iSelectedIndex As Integer = lstExportCols.SelectedIndex
@@ -92,7 +97,7 @@ Friend Class ExportStep2
         End If
     End Sub
 
-    Private Sub btnColUp_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnColUp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnColUp.Click
         Dim iSelectedIndex As Integer = lstExportCols.SelectedIndex
 
         ' Skips both the top item and the case where nothing is selected (-1).
@@ -197,6 +202,16 @@ Partial Friend Class ExportColumnAttributes
     ''' </summary>
     Private _fixedLength As UInteger
 #End Region
+
+    ''' <summary>
+    ''' The export name starts as the column's name.
+    ''' </summary>
+    Friend Sub New(ByVal sName As String, ByVal dataType As Type, ByVal prevStep As ExportStep1)
+        _name = sName
+        _exportName = sName
+        _dataType = dataType
+        _prevStep = prevStep
+    End Sub
 
 #Region "ToString Override"
     ''' <summary>

@@ -4,6 +4,11 @@ Friend Class ExportStep3
 
     Private dtData As System.Data.DataTable
 
+    Friend Sub New(ByVal dt As DataTable)
+        InitializeComponent()
+        dtData = dt
+    End Sub
+
 #Region "Initialization"
 
     Private Sub ExportStep3_ShowStep(ByVal sender As Object, ByVal e As TSWizards.ShowStepEventArgs)

@@ -5,6 +5,11 @@ Imports DataMate.Utility
 Namespace ExportWizard
 Friend Class ExportStep4
 
+    Friend Sub New(ByVal dt As DataTable)
+        InitializeComponent()
+        tblExp = dt
+    End Sub
+
     ''' <summary>
     ''' The write order here must match the read order in ExportFileDef. Enums are stored as Int32,
     ''' and the column count comes before the columns.

@@ -19,6 +19,13 @@ Class ImportColumnAttributesReadOnlyPD
     Private m_importStep2 As ImportStep2
     Private m_readOnly As Boolean
 
+    Friend Sub New(ByVal pd As PropertyDescriptor, ByVal bReadOnly As Boolean, ByVal step1 As ImportStep1, ByVal step2 As ImportStep2)
+        MyBase.New(pd)
+        m_readOnly = bReadOnly
+        m_importStep1 = step1
+        m_importStep2 = step2
+    End Sub
+
     Public Overrides ReadOnly Property IsReadOnly() As Boolean
         Get
             ' The column name stays editable in every case.
@@ -50,6 +57,11 @@ Class CopyTableColumnAttributesReadOnlyPD
 
     Private m_readOnly As Boolean
 
+    Friend Sub New(ByVal pd As PropertyDescriptor, ByVal bReadOnly As Boolean)
+        MyBase.New(pd)
+        m_readOnly = bReadOnly
+    End Sub
+
     Public Overrides ReadOnly Property IsReadOnly() As Boolean
         Get
             If m_readOnly Then
@@ -75,6 +87,11 @@ Class ColumnAttributesPropertyDescriptor
     Inherits PropertyDescriptor
 
     Protected _pd As PropertyDescriptor
+
+    Friend Sub New(ByVal pd As PropertyDescriptor)
+        MyBase.New(pd)
+        _pd = pd
+    End Sub
 
     Public Overrides ReadOnly Property ComponentType() As Type
         Get
@@ -107,9 +124,9 @@ Class ColumnAttributesPropertyDescriptor
     End Sub
 
     Public Overrides Sub SetValue(ByVal component As Object, ByVal val As Object)
-        ' The SourceColName drop-down can hand back a ColumnAttributes object. Only its Name is
-        ' stored.
-        If TypeOf val Is ColumnAttributes AndAlso String.Compare("SourceColName", Name, True) = 0 Then
+        ' The Name drop-down (ColNamesListConverter) can hand back a ColumnAttributes object. Only
+        ' its Name is stored.
+        If TypeOf val Is ColumnAttributes AndAlso String.Compare(TextRes.NewColName, Name, True) = 0 Then
             _pd.SetValue(component, (CType(val, ColumnAttributes)).Name)
         Else
             _pd.SetValue(component, val)

@@ -21,12 +21,27 @@ Friend MustInherit Class FileImporter
     Protected _reader As StreamReader
     Protected _importCols As List(Of ColumnAttributes)
 
+    ''' <summary>
+    ''' Opens the file to read; StreamReader takes its encoding from a byte order mark.
+    ''' </summary>
+    Protected Sub New(ByVal sFileName As String, ByVal importCols As List(Of ColumnAttributes))
+        _sFileName = sFileName
+        _importCols = importCols
+        _reader = New StreamReader(sFileName, True)
+    End Sub
+
 
 End Class
 
 
 Friend Class DelimitedFileImporter
     Inherits FileImporter
+
+    Friend Sub New(ByVal sFileName As String, ByVal importCols As List(Of ColumnAttributes), ByVal sDelimChar As String, ByVal sQuoteChar As String)
+        MyBase.New(sFileName, importCols)
+        _sDelimChar = sDelimChar
+        _sQuoteChar = sQuoteChar
+    End Sub
 
     ''' <summary>
     ''' Returns Nothing at end of stream. Every character of _sDelimChar acts as a separator.
@@ -72,6 +87,10 @@ End Class
 
 Friend Class FixedLengthFileImporter
     Inherits FileImporter
+
+    Friend Sub New(ByVal sFileName As String, ByVal importCols As List(Of ColumnAttributes))
+        MyBase.New(sFileName, importCols)
+    End Sub
 
     ''' <summary>
     ''' Cuts fields by each column's FixedLength, in list order. For example, widths 3,4 on "abcde"

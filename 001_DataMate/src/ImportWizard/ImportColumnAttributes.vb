@@ -21,6 +21,16 @@ Namespace ImportWizard
         ' If the source column is to be imported, or not.
         Private _bImport As Boolean
 
+        ''' <summary>
+        ''' A new column is imported.
+        ''' </summary>
+        Friend Sub New(ByVal sName As String, ByVal dbTypes() As String, ByVal step1 As ImportStep1, ByVal step2 As ImportStep2)
+            MyBase.New(sName, dbTypes)
+            ws1 = step1
+            ws2 = step2
+            _bImport = True
+        End Sub
+
         <Description("Import Column"), Category("Settings")> _
         Public Property [Import]() As Boolean
             Get

@@ -260,7 +260,7 @@ Partial Class ImportStep1
         Me.Controls.Add(Me.lblFileName)
         Me.Controls.Add(Me.btnSelectFile)
         Me.Name = "ImportStep1"
-        Me.NextStep = Nothing
+        Me.NextStep = ImportStep2.STEP_KEY
         Me.Size = New System.Drawing.Size(747, 340)
         Me.StepDescription = ImportText.ImportStep1_Warning
         Me.StepTitle = ImportText.ImportStep1_Title

@@ -13,6 +13,7 @@ Namespace ImportWizard
     Friend Class ImportStep1
         Inherits BaseInteriorStep
 
+        Friend Const STEP_KEY As String = "ImportStep1"
 
         ''' <summary> 
         ''' The selected Import File. 
@@ -25,6 +26,11 @@ Namespace ImportWizard
         Friend SkipLines As Integer
 
         Private _db As DbConn
+
+        Friend Sub New(ByVal db As DbConn)
+            InitializeComponent()
+            _db = db
+        End Sub
 
 
         ''' <summary> 

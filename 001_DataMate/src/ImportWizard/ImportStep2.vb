@@ -2,6 +2,8 @@ Namespace ImportWizard
 Partial Friend Class ImportStep2
     Inherits TSWizards.BaseInteriorStep
 
+    Friend Const STEP_KEY As String = "ImportStep2"
+
     Private Conn As DbConn
     Private Step1 As ImportStep1
     Friend ImportCols As List(Of ColumnAttributes)
@@ -11,6 +13,11 @@ Partial Friend Class ImportStep2
 
     Friend SetIdentityInsertOn As Boolean
     Private Updating As Boolean
+
+    Friend Sub New(ByVal conn As DbConn)
+        InitializeComponent()
+        Me.Conn = conn
+    End Sub
 
     Public Overrides Sub Serialize(ByVal writer As System.IO.BinaryWriter, ByVal nVersion As Integer)
     End Sub

@@ -4,6 +4,11 @@ Partial Class ImportStep3
 
     Private m_dbConn As DbConn
 
+    Friend Sub New(ByVal conn As DbConn)
+        InitializeComponent()
+        m_dbConn = conn
+    End Sub
+
     Public Overrides Sub Serialize(ByVal bWriter As System.IO.BinaryWriter, ByVal nVersion As Integer)
     End Sub
 

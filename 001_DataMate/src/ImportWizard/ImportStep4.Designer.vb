@@ -79,8 +79,8 @@ Partial Class ImportStep4
        Me.Controls.Add(Me.lstImportSettings)
        Me.IsFinished = True
        Me.Name = "ImportStep4"
-       Me.NextStep = -1
-       Me.PreviousStep = ImportStep2.STEP_KEY
+       Me.NextStep = ""
+       Me.PreviousStep = "ImportStep3"
        Me.Size = New System.Drawing.Size(744, 337)
        Me.StepDescription = "Review the options you've chosen above. Then click the Finish button."
        Me.StepTitle = "Import Settings"

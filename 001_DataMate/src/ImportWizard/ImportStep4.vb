@@ -11,6 +11,11 @@ Friend Class ImportStep4
    Private m_step1 As ImportStep1
    Private m_step2 As ImportStep2
 
+   Friend Sub New(ByVal conn As DbConn)
+       InitializeComponent()
+       m_dbUtil = conn
+   End Sub
+
    ''' <summary>
    ''' Runs each time the step is shown, so both lists are cleared and rebuilt from the current
    ''' values of steps 1 and 2.
@@ -113,13 +118,13 @@ Friend Class ImportStep4
    End Sub
 
    ''' <summary>
-   ''' Table name and create script are copied only for a new table. For an existing table they keep
-   ''' their ImportSettings defaults.
+   ''' The create script is copied only for a new table. For an existing table it keeps its
+   ''' ImportSettings default.
    ''' </summary>
    Private Sub FillSettings(ByVal settings As ImportSettings)
        settings.IsNewTable = m_step2.IsNewTable
+       settings.TableName = m_step2.TableName
        If (m_step2.IsNewTable) Then
-           settings.TableName = m_step2.TableName
            settings.CreateTableSql = m_step2.CreateTableSql
        End If
        settings.SetIdentityInsertOn = m_step2.SetIdentityInsertOn

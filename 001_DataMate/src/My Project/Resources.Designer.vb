@@ -17,6 +17,36 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property AddInFilter() As String
+            Get
+                Return ResourceManager.GetString("AddInFilter")
+            End Get
+        End Property
+
+        Friend ReadOnly Property AddInPickClass() As String
+            Get
+                Return ResourceManager.GetString("AddInPickClass")
+            End Get
+        End Property
+
+        Friend ReadOnly Property btnMoveDownCol() As String
+            Get
+                Return ResourceManager.GetString("btnMoveDownCol")
+            End Get
+        End Property
+
+        Friend ReadOnly Property btnMoveUpImportCol() As String
+            Get
+                Return ResourceManager.GetString("btnMoveUpImportCol")
+            End Get
+        End Property
+
+        Friend ReadOnly Property btnRefreshTargets() As String
+            Get
+                Return ResourceManager.GetString("btnRefreshTargets")
+            End Get
+        End Property
+
         Friend ReadOnly Property CDLG_FLTR_CE() As String
             Get
                 Return ResourceManager.GetString("CDLG_FLTR_CE")
@@ -26,6 +56,108 @@ Namespace My.Resources
         Friend ReadOnly Property CDLG_FLTR_SQLITE() As String
             Get
                 Return ResourceManager.GetString("CDLG_FLTR_SQLITE")
+            End Get
+        End Property
+
+        Friend ReadOnly Property chkIdentityInsert() As String
+            Get
+                Return ResourceManager.GetString("chkIdentityInsert")
+            End Get
+        End Property
+
+        Friend ReadOnly Property cmbDstTable() As String
+            Get
+                Return ResourceManager.GetString("cmbDstTable")
+            End Get
+        End Property
+
+        Friend ReadOnly Property ColumnAttributes() As String
+            Get
+                Return ResourceManager.GetString("ColumnAttributes")
+            End Get
+        End Property
+
+        Friend ReadOnly Property ColumnName() As String
+            Get
+                Return ResourceManager.GetString("ColumnName")
+            End Get
+        End Property
+
+        Friend ReadOnly Property CopyTableStep1() As String
+            Get
+                Return ResourceManager.GetString("CopyTableStep1")
+            End Get
+        End Property
+
+        Friend ReadOnly Property CopyTableStep1Desc() As String
+            Get
+                Return ResourceManager.GetString("CopyTableStep1Desc")
+            End Get
+        End Property
+
+        Friend ReadOnly Property CopyTableStep1Names() As String
+            Get
+                Return ResourceManager.GetString("CopyTableStep1Names")
+            End Get
+        End Property
+
+        Friend ReadOnly Property CopyTableStep1Select() As String
+            Get
+                Return ResourceManager.GetString("CopyTableStep1Select")
+            End Get
+        End Property
+
+        Friend ReadOnly Property CopyTableStep1SelectCol() As String
+            Get
+                Return ResourceManager.GetString("CopyTableStep1SelectCol")
+            End Get
+        End Property
+
+        Friend ReadOnly Property CopyTableStep1Src() As String
+            Get
+                Return ResourceManager.GetString("CopyTableStep1Src")
+            End Get
+        End Property
+
+        Friend ReadOnly Property CopyTableStep2() As String
+            Get
+                Return ResourceManager.GetString("CopyTableStep2")
+            End Get
+        End Property
+
+        Friend ReadOnly Property CopyTableStep3() As String
+            Get
+                Return ResourceManager.GetString("CopyTableStep3")
+            End Get
+        End Property
+
+        Friend ReadOnly Property CopyTblStep1Name() As String
+            Get
+                Return ResourceManager.GetString("CopyTblStep1Name")
+            End Get
+        End Property
+
+        Friend ReadOnly Property CopyTblStep2Name() As String
+            Get
+                Return ResourceManager.GetString("CopyTblStep2Name")
+            End Get
+        End Property
+
+        Friend ReadOnly Property CopyTblStep3Name() As String
+            Get
+                Return ResourceManager.GetString("CopyTblStep3Name")
+            End Get
+        End Property
+
+        Friend ReadOnly Property CopyTblWizardName() As String
+            Get
+                Return ResourceManager.GetString("CopyTblWizardName")
+            End Get
+        End Property
+
+        Friend ReadOnly Property CopyTblWizardTitle() As String
+            Get
+                Return ResourceManager.GetString("CopyTblWizardTitle")
             End Get
         End Property
 
@@ -131,6 +263,12 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property DbTypeReq_1() As String
+            Get
+                Return ResourceManager.GetString("DbTypeReq_1")
+            End Get
+        End Property
+
         Friend ReadOnly Property DbUniqueIdentifier() As String
             Get
                 Return ResourceManager.GetString("DbUniqueIdentifier")
@@ -155,6 +293,54 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property DstTableNameReq() As String
+            Get
+                Return ResourceManager.GetString("DstTableNameReq")
+            End Get
+        End Property
+
+        Friend ReadOnly Property ExportStep2_ValFixedLengthReq() As String
+            Get
+                Return ResourceManager.GetString("ExportStep2_ValFixedLengthReq")
+            End Get
+        End Property
+
+        Friend ReadOnly Property ExportStep2_ValReqd() As String
+            Get
+                Return ResourceManager.GetString("ExportStep2_ValReqd")
+            End Get
+        End Property
+
+        Friend ReadOnly Property ExportWizardTitle() As String
+            Get
+                Return ResourceManager.GetString("ExportWizardTitle")
+            End Get
+        End Property
+
+        Friend ReadOnly Property FontLabel() As String
+            Get
+                Return ResourceManager.GetString("FontLabel")
+            End Get
+        End Property
+
+        Friend ReadOnly Property IfTargetTableDoesnt() As String
+            Get
+                Return ResourceManager.GetString("IfTargetTableDoesnt")
+            End Get
+        End Property
+
+        Friend ReadOnly Property ImportColumns() As String
+            Get
+                Return ResourceManager.GetString("ImportColumns")
+            End Get
+        End Property
+
+        Friend ReadOnly Property ImportWizardTitle() As String
+            Get
+                Return ResourceManager.GetString("ImportWizardTitle")
+            End Get
+        End Property
+
         Friend ReadOnly Property KEY_APP_BASE() As String
             Get
                 Return ResourceManager.GetString("KEY_APP_BASE")
@@ -164,6 +350,54 @@ Namespace My.Resources
         Friend ReadOnly Property KEY_CNN() As String
             Get
                 Return ResourceManager.GetString("KEY_CNN")
+            End Get
+        End Property
+
+        Friend ReadOnly Property lblColAttr() As String
+            Get
+                Return ResourceManager.GetString("lblColAttr")
+            End Get
+        End Property
+
+        Friend ReadOnly Property lblImportCols() As String
+            Get
+                Return ResourceManager.GetString("lblImportCols")
+            End Get
+        End Property
+
+        Friend ReadOnly Property lblSourceTable() As String
+            Get
+                Return ResourceManager.GetString("lblSourceTable")
+            End Get
+        End Property
+
+        Friend ReadOnly Property lblSrcTable() As String
+            Get
+                Return ResourceManager.GetString("lblSrcTable")
+            End Get
+        End Property
+
+        Friend ReadOnly Property lblTargetTable() As String
+            Get
+                Return ResourceManager.GetString("lblTargetTable")
+            End Get
+        End Property
+
+        Friend ReadOnly Property listImportCols() As String
+            Get
+                Return ResourceManager.GetString("listImportCols")
+            End Get
+        End Property
+
+        Friend ReadOnly Property Microsoft_Sans_Serif() As String
+            Get
+                Return ResourceManager.GetString("Microsoft_Sans_Serif")
+            End Get
+        End Property
+
+        Friend ReadOnly Property Microsoft_Sans_Serif1() As String
+            Get
+                Return ResourceManager.GetString("Microsoft_Sans_Serif1")
             End Get
         End Property
 
@@ -191,9 +425,99 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property propAttributes() As String
+            Get
+                Return ResourceManager.GetString("propAttributes")
+            End Get
+        End Property
+
         Friend ReadOnly Property RegDbFile() As String
             Get
                 Return ResourceManager.GetString("RegDbFile")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_ConnStr() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_ConnStr")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_DBName() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_DBName")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_Hostname() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_Hostname")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_HostPassword() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_HostPassword")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_HostUsername() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_HostUsername")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_MaxRows() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_MaxRows")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_Password() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_Password")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_ProxyAddress() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_ProxyAddress")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_ProxyPassword() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_ProxyPassword")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_ProxyPort() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_ProxyPort")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_ProxyUsername() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_ProxyUsername")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_Server() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_Server")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_ServerPath() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_ServerPath")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_ServerPort() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_ServerPort")
             End Get
         End Property
 
@@ -203,9 +527,45 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property REGENTRY_Timeout() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_Timeout")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_UseAsp() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_UseAsp")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_UseProxy() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_UseProxy")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_Username() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_Username")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGENTRY_UseSSL() As String
+            Get
+                Return ResourceManager.GetString("REGENTRY_UseSSL")
+            End Get
+        End Property
+
         Friend ReadOnly Property REGPATH_Core() As String
             Get
                 Return ResourceManager.GetString("REGPATH_Core")
+            End Get
+        End Property
+
+        Friend ReadOnly Property REGPATH_WebConnections() As String
+            Get
+                Return ResourceManager.GetString("REGPATH_WebConnections")
             End Get
         End Property
 
@@ -299,6 +659,18 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property SetPropertyIDENTITY_INSERTOff() As String
+            Get
+                Return ResourceManager.GetString("SetPropertyIDENTITY_INSERTOff")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SourceTable() As String
+            Get
+                Return ResourceManager.GetString("SourceTable")
+            End Get
+        End Property
+
         Friend ReadOnly Property SQLITE_AUTOINCREMENT() As String
             Get
                 Return ResourceManager.GetString("SQLITE_AUTOINCREMENT")
@@ -377,6 +749,66 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property SQLWEB_ConnStrTag() As String
+            Get
+                Return ResourceManager.GetString("SQLWEB_ConnStrTag")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLWEB_DbnTag() As String
+            Get
+                Return ResourceManager.GetString("SQLWEB_DbnTag")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLWEB_HttpHost() As String
+            Get
+                Return ResourceManager.GetString("SQLWEB_HttpHost")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLWEB_HttpsHost() As String
+            Get
+                Return ResourceManager.GetString("SQLWEB_HttpsHost")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLWEB_Provider() As String
+            Get
+                Return ResourceManager.GetString("SQLWEB_Provider")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLWEB_PwdTag() As String
+            Get
+                Return ResourceManager.GetString("SQLWEB_PwdTag")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLWEB_RowsAffected() As String
+            Get
+                Return ResourceManager.GetString("SQLWEB_RowsAffected")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLWEB_UidTag() As String
+            Get
+                Return ResourceManager.GetString("SQLWEB_UidTag")
+            End Get
+        End Property
+
+        Friend ReadOnly Property SQLWEB_VersionNumber() As String
+            Get
+                Return ResourceManager.GetString("SQLWEB_VersionNumber")
+            End Get
+        End Property
+
+        Friend ReadOnly Property StepDescriptionFor() As String
+            Get
+                Return ResourceManager.GetString("StepDescriptionFor")
+            End Get
+        End Property
+
         Friend ReadOnly Property STR_AskDeleteConn() As String
             Get
                 Return ResourceManager.GetString("STR_AskDeleteConn")
@@ -407,6 +839,12 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property STR_NoServer() As String
+            Get
+                Return ResourceManager.GetString("STR_NoServer")
+            End Get
+        End Property
+
         Friend ReadOnly Property STR_SaveMsg() As String
             Get
                 Return ResourceManager.GetString("STR_SaveMsg")
@@ -422,6 +860,48 @@ Namespace My.Resources
         Friend ReadOnly Property table_name() As String
             Get
                 Return ResourceManager.GetString("table_name")
+            End Get
+        End Property
+
+        Friend ReadOnly Property TARGET_NAME_HEADER() As String
+            Get
+                Return ResourceManager.GetString("TARGET_NAME_HEADER")
+            End Get
+        End Property
+
+        Friend ReadOnly Property TargetTable() As String
+            Get
+                Return ResourceManager.GetString("TargetTable")
+            End Get
+        End Property
+
+        Friend ReadOnly Property TargetTableImportColumns() As String
+            Get
+                Return ResourceManager.GetString("TargetTableImportColumns")
+            End Get
+        End Property
+
+        Friend ReadOnly Property tblName() As String
+            Get
+                Return ResourceManager.GetString("tblName")
+            End Get
+        End Property
+
+        Friend ReadOnly Property TEXT_FILE_NAME_HEADER() As String
+            Get
+                Return ResourceManager.GetString("TEXT_FILE_NAME_HEADER")
+            End Get
+        End Property
+
+        Friend ReadOnly Property TgtColNameReqForCol_1() As String
+            Get
+                Return ResourceManager.GetString("TgtColNameReqForCol_1")
+            End Get
+        End Property
+
+        Friend ReadOnly Property TgtTypeReqForCol_1() As String
+            Get
+                Return ResourceManager.GetString("TgtTypeReqForCol_1")
             End Get
         End Property
 
