@@ -104,11 +104,11 @@ Namespace TSWizards
 
         Protected Friend wizardTop As New Panel With {.Dock = DockStyle.Top, .Height = 74, .BackColor = SystemColors.Window}
         Protected Friend panelStep As New Panel With {.Dock = DockStyle.Fill}
-        Protected Friend BtnLoadSettings As New Button With {.Text = "Load Settings...", .Size = New Size(110, 27)}
-        Protected Friend BtnSaveSettings As New Button With {.Text = "Save Settings...", .Size = New Size(110, 27)}
-        Protected Friend cancel As New Button With {.Text = "Cancel", .Size = New Size(100, 27)}
-        Protected Friend back As New Button With {.Text = "< Back", .Size = New Size(100, 27)}
-        Protected Friend [next] As New Button With {.Text = "Next >", .Size = New Size(100, 27)}
+        Protected Friend BtnLoadSettings As New Button With {.Name = "BtnLoadSettings", .Text = "Load Settings...", .Size = New Size(110, 27)}
+        Protected Friend BtnSaveSettings As New Button With {.Name = "BtnSaveSettings", .Text = "Save Settings...", .Size = New Size(110, 27)}
+        Protected Friend cancel As New Button With {.Name = "cancel", .Text = "Cancel", .Size = New Size(100, 27)}
+        Protected Friend back As New Button With {.Name = "back", .Text = "< Back", .Size = New Size(100, 27)}
+        Protected Friend [next] As New Button With {.Name = "next", .Text = "Next >", .Size = New Size(100, 27)}
         Private ReadOnly m_lblTitle As New Label With {.Location = New Point(12, 8), .AutoSize = True, .Font = New Font(SystemFonts.DefaultFont, FontStyle.Bold)}
         Private ReadOnly m_lblDescription As New Label With {.Location = New Point(24, 32), .AutoSize = True}
         Private ReadOnly m_steps As New Dictionary(Of String, BaseInteriorStep)

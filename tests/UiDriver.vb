@@ -66,6 +66,17 @@ Friend Class UiDriver
         Return DirectCast(owner.Controls.Find(name, True)(0), T)
     End Function
 
+    ''' <summary>
+    ''' The first control of type T under owner.
+    ''' </summary>
+    Friend Shared Function Find(Of T As Control)(ByVal owner As Control) As T
+        For Each c As Control In owner.Controls
+            Dim found As T = If(TypeOf c Is T, DirectCast(c, T), Find(Of T)(c))
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
     Friend Shared Sub SetText(ByVal owner As Control, ByVal name As String, ByVal text As String)
         Ctl(Of Control)(owner, name).Text = text
     End Sub

@@ -21,9 +21,9 @@ Public Class CopyTableWizard
     Friend Sub New(ByVal src As DbConn, ByVal srcTable As String, ByVal dst As DbConn, ByVal dstTable As String, ByVal tblSchema As DataTable)
         InitializeComponent()
         SrcConn = src
-        SrcTable = srcTable
+        Me.SrcTable = srcTable
         DstConn = dst
-        DstTable = dstTable
+        Me.DstTable = dstTable
         Me.TblSchema = tblSchema
     End Sub
 
