@@ -123,6 +123,9 @@ Namespace TSWizards
             Dim buttons As New Panel With {.Dock = DockStyle.Bottom, .Height = 45}
             BtnLoadSettings.Location = New Point(8, 8)
             BtnSaveSettings.Location = New Point(124, 8)
+            cancel.Location = New Point(404, 8)
+            back.Location = New Point(535, 8)
+            [next].Location = New Point(650, 8)
             buttons.Controls.AddRange(New Control() {BtnLoadSettings, BtnSaveSettings, cancel, back, [next]})
             wizardTop.Controls.AddRange(New Control() {m_lblTitle, m_lblDescription})
             Controls.AddRange(New Control() {panelStep, buttons, wizardTop})

@@ -40,7 +40,13 @@ Friend Class UiDriver
             If m_handlers.ContainsKey(f.GetType()) Then
                 m_seen.Add(f)
                 Dim handler As Action(Of Form) = m_handlers(f.GetType())
-                f.BeginInvoke(Sub() handler(f))
+                f.BeginInvoke(Sub()
+                                  Try
+                                      handler(f)
+                                  Catch ex As Exception
+                                      Console.WriteLine("HANDLER: " & ex.ToString())
+                                  End Try
+                              End Sub)
             End If
         Next
     End Sub
