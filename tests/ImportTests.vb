@@ -1,0 +1,132 @@
+Imports DataMate.ImportWizard
+
+Public Class ImportTests
+
+    ''' <summary>
+    ''' Connects a SQLite file holding table Existing (Code, Qty) and selects its connection node.
+    ''' </summary>
+    Private Shared Function Connect(ByVal ui As UiDriver, ByVal main As MainFrm) As DbConn
+        Dim file As String = TestDb.NewPath(".db")
+        TestDb.Create(file, "CREATE TABLE Existing (Code TEXT, Qty INTEGER)").Close()
+        Dim node As TreeNode = ConnectSqlite(ui, main, file)
+        main.DbView.SelectedNode = node
+        ui.OnShown(Of CreateTableFrm)(Sub(dlg) UiDriver.Click(dlg, "btnOK"))
+        Return ConnOf(node)
+    End Function
+
+    ''' <summary>
+    ''' Opens the import wizard on the selected connection and hands it to drive.
+    ''' </summary>
+    Private Shared Sub Import(ByVal ui As UiDriver, ByVal main As MainFrm, ByVal drive As Action(Of ImportWizard.ImportWizard))
+        ui.OnShown(Of ImportWizard.ImportWizard)(drive)
+        main.DbView.ContextMenuStrip.Items("mnuImport").PerformClick()
+    End Sub
+
+    Private Shared Function ImportCols(ByVal w As Form) As List(Of ImportColumnAttributes)
+        Return UiDriver.Ctl(Of ListBox)(w, "LstImportCols").Items.Cast(Of ImportColumnAttributes)().ToList()
+    End Function
+
+    ''' <summary>
+    ''' Steps 1 and 2 for a comma file with a header line into the new table People; more runs on
+    ''' step 4 before Finish.
+    ''' </summary>
+    Private Shared Sub ImportCsvIntoNewTable(ByVal ui As UiDriver, ByVal main As MainFrm, ByVal csv As String, ByVal more As Action(Of Form))
+        Import(ui, main, Sub(w)
+                             UiDriver.SetText(w, "txtFileName", csv)
+                             UiDriver.Check(w, "rdoDelimComma")
+                             UiDriver.Click(w, "next")
+                             UiDriver.Ctl(Of CheckBox)(w, "ChkColNamesFrom1stLine").Checked = True
+                             UiDriver.Ctl(Of ComboBox)(w, "CmbTableName").Text = "People"
+                             ImportCols(w)(0).DbType = "TEXT"
+                             ImportCols(w)(1).DbType = "INTEGER"
+                             UiDriver.Click(w, "next")
+                             UiDriver.Click(w, "next")
+                             more(w)
+                             UiDriver.Click(w, "next")
+                         End Sub)
+    End Sub
+
+    Private Shared Function NewCsv() As String
+        Dim csv As String = TestDb.NewPath(".csv")
+        File.WriteAllText(csv, "Name,Age" & vbLf & "Ann,31" & vbLf & "Bob,42" & vbLf)
+        Return csv
+    End Function
+
+    <Fact>
+    Public Sub ACommaFileWithHeaderGoesIntoANewTable()
+        Using ui As New UiDriver(), main As New MainFrm()
+            Dim conn As DbConn = Connect(ui, main)
+            ImportCsvIntoNewTable(ui, main, NewCsv(), Sub(w)
+                                                      End Sub)
+            Dim dt As DataTable = conn.Execute("SELECT Name, Age, typeof(Age) FROM People ORDER BY Name", False)
+            Assert.Equal(2, dt.Rows.Count)
+            Assert.Equal("Bob", dt.Rows(1)(0))
+            Assert.Equal(42L, dt.Rows(1)(1))
+            Assert.Equal("integer", dt.Rows(1)(2))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AFixedLengthFileGoesIntoAnExistingTable()
+        Dim txt As String = TestDb.NewPath(".txt")
+        File.WriteAllText(txt, "AB  12" & vbLf & "CD   7" & vbLf)
+        Using ui As New UiDriver(), main As New MainFrm()
+            Dim conn As DbConn = Connect(ui, main)
+            Import(ui, main, Sub(w)
+                                 UiDriver.SetText(w, "txtFileName", txt)
+                                 UiDriver.Check(w, "rdoFixedLength")
+                                 UiDriver.Click(w, "next")
+                                 UiDriver.Ctl(Of ComboBox)(w, "CmbTableName").SelectedIndex = 0
+                                 UiDriver.Click(w, "BtnAll")
+                                 ImportCols(w)(0).FixedLength = 4UI
+                                 ImportCols(w)(1).FixedLength = 3UI
+                                 UiDriver.Click(w, "next")
+                                 UiDriver.Click(w, "next")
+                                 UiDriver.Click(w, "next")
+                             End Sub)
+            Dim dt As DataTable = conn.Execute("SELECT Code, Qty FROM Existing ORDER BY Code", False)
+            Assert.Equal(2, dt.Rows.Count)
+            Assert.Equal("CD", dt.Rows(1)(0))
+            Assert.Equal(7L, dt.Rows(1)(1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ASavedDefinitionImportsTheSameRowsAgain()
+        Dim definition As String = TestDb.NewPath(".imd")
+        Using ui As New UiDriver(), main As New MainFrm()
+            Dim conn As DbConn = Connect(ui, main)
+            ImportCsvIntoNewTable(ui, main, NewCsv(), Sub(w)
+                                                          ui.OnFileDialog(definition)
+                                                          UiDriver.Click(w, "BtnSaveSettings")
+                                                      End Sub)
+            conn.Execute("DELETE FROM People WHERE Name = 'Ann'", True)
+            Import(ui, main, Sub(w)
+                                 ui.OnFileDialog(definition)
+                                 UiDriver.Click(w, "BtnLoadSettings")
+                                 UiDriver.Click(w, "cancel")
+                             End Sub)
+            Assert.Contains("Import Successful!", ui.Messages)
+            Dim dt As DataTable = conn.Execute("SELECT Name, Age FROM People ORDER BY Name", False)
+            Assert.Equal(2, dt.Rows.Count)
+            Assert.Equal(31L, dt.Rows(0)(1))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AMissingFileGetsStepOnesMessage()
+        Using ui As New UiDriver(), main As New MainFrm()
+            Connect(ui, main)
+            Dim stayed As Boolean
+            Import(ui, main, Sub(w)
+                                 UiDriver.SetText(w, "txtFileName", TestDb.NewPath(".csv"))
+                                 UiDriver.Click(w, "next")
+                                 stayed = UiDriver.Find(Of ImportStep1)(w).Visible
+                                 UiDriver.Click(w, "cancel")
+                             End Sub)
+            Assert.Contains(ImportText.ImportStep1_Error_FileNotFound, ui.Messages)
+            Assert.True(stayed)
+        End Using
+    End Sub
+
+End Class
