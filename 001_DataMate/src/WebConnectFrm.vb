@@ -243,11 +243,11 @@ _e:
                 End If
             End If
 
-            ' Open uses m_curConnInfo, which holds the dialog's values only after InternalAdd's
-            ' Assign. Using disposes the wait cursor even if Open throws.
+            ' Open uses the values just read from the dialog, saved or not. Using disposes the wait
+            ' cursor even if Open throws.
             Using New Utils.WaitCursor()
                 WebConn.Open( _
-                    m_curConnInfo, _
+                    cinfo, _
                     False _
                 )
             End Using

@@ -22,8 +22,8 @@ Class WebConnectionInfo
         MyBase.Clear(bKeepId)
         Me.Hostname = ""
         Me.ServerPath = ""
-        Me.Username = ""
-        Me.Password = ""
+        Me.HostUsername = ""
+        Me.HostPassword = ""
 
         Me.UseProxy = False
         Me.ServerPort = WebConnectionInfo.DEF_PORT
