@@ -139,12 +139,20 @@ Friend Module TestDb
     End Function
 
     ''' <summary>
+    ''' Shows the main window and closes the trial dialog that it opens first.
+    ''' </summary>
+    Friend Sub ShowMain(ByVal ui As UiDriver, ByVal main As MainFrm)
+        ui.OnShown(Of TrialDlg)(Sub(dlg) UiDriver.Click(dlg, "m_okBtn"))
+        main.Show()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>
     ''' Opens the main window and connects through its Connect dialog, filled in by fill. Returns
     ''' the new connection's node.
     ''' </summary>
     Friend Function ConnectThroughDialog(ByVal ui As UiDriver, ByVal main As MainFrm, ByVal fill As Action(Of ConnectFrm)) As TreeNode
-        main.Show()
-        Application.DoEvents()
+        ShowMain(ui, main)
         ui.OnShown(Of ConnectFrm)(Sub(dlg)
                                      fill(dlg)
                                      UiDriver.Click(dlg, "btnOK")

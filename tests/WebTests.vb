@@ -17,8 +17,7 @@ Public Class WebTests
             conn.Execute(String.Format("INSERT INTO T (Name) VALUES ('n{0}')", i), True)
         Next
         conn.Close()
-        main.Show()
-        Application.DoEvents()
+        ShowMain(ui, main)
         ui.OnShown(Of WebConnectFrm)(Sub(dlg)
                                         UiDriver.SetText(dlg, "m_HostnameTB", "127.0.0.1")
                                         UiDriver.SetText(dlg, "m_ServerPathTB", "sqlweb")

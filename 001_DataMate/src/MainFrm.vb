@@ -42,7 +42,14 @@ Public Class MainFrm
         m_bNagged = True
     End Sub
 
+    ''' <summary>
+    ''' Unlicensed, the trial dialog comes first, once.
+    ''' </summary>
     Private Sub MainFrm_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
+        If Not LicenseInfo.IsLicensed AndAlso Not m_bNagged Then
+            Dim dlg As New TrialDlg(My.Resources.TrialTitle)
+            dlg.ShowDialog(Me)
+        End If
         ShowStartupDialog()
     End Sub
 

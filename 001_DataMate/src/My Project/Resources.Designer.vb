@@ -29,6 +29,12 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property ApplyLicUrl() As String
+            Get
+                Return ResourceManager.GetString("ApplyLicUrl")
+            End Get
+        End Property
+
         Friend ReadOnly Property btnMoveDownCol() As String
             Get
                 Return ResourceManager.GetString("btnMoveDownCol")
@@ -383,6 +389,18 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property LicInstCodeValueName() As String
+            Get
+                Return ResourceManager.GetString("LicInstCodeValueName")
+            End Get
+        End Property
+
+        Friend ReadOnly Property LicInstIdValueName() As String
+            Get
+                Return ResourceManager.GetString("LicInstIdValueName")
+            End Get
+        End Property
+
         Friend ReadOnly Property listImportCols() As String
             Get
                 Return ResourceManager.GetString("listImportCols")
@@ -566,6 +584,12 @@ Namespace My.Resources
         Friend ReadOnly Property REGPATH_WebConnections() As String
             Get
                 Return ResourceManager.GetString("REGPATH_WebConnections")
+            End Get
+        End Property
+
+        Friend ReadOnly Property RTLicSubKey() As String
+            Get
+                Return ResourceManager.GetString("RTLicSubKey")
             End Get
         End Property
 
@@ -902,6 +926,12 @@ Namespace My.Resources
         Friend ReadOnly Property TgtTypeReqForCol_1() As String
             Get
                 Return ResourceManager.GetString("TgtTypeReqForCol_1")
+            End Get
+        End Property
+
+        Friend ReadOnly Property TrialTitle() As String
+            Get
+                Return ResourceManager.GetString("TrialTitle")
             End Get
         End Property
 
