@@ -1,5 +1,3 @@
-Imports System.IO
-
 Namespace ExportWizard
 ''' <summary>
 ''' Step keys of the export wizard.
@@ -18,11 +16,6 @@ Friend Class ExportWizard
 
     Friend Const SettingsDlgTitle As String = "Export settings"
     Friend Const SettingsDlgFilter As String = "Export settings (*.exs)|*.exs|All files (*.*)|*.*"
-    ''' <summary>
-    ''' The version that ExportStep4.ExportFileDef reads first.
-    ''' </summary>
-    Private Const SETTINGS_VERSION As Short = 1
-
     Private ReadOnly m_dt As DataTable
     Private m_steps() As TSWizards.BaseInteriorStep
 
@@ -45,16 +38,8 @@ Friend Class ExportWizard
         AddStep(ChrW(13705), m_steps(3))
     End Sub
 
-    ''' <summary>
-    ''' Writes the version, then what each step saves.
-    ''' </summary>
     Protected Overrides Sub SaveSettingsClicked(ByVal sSettingsFile As String)
-        Using writer As New BinaryWriter(File.Create(sSettingsFile))
-            writer.Write(SETTINGS_VERSION)
-            For Each oStep As TSWizards.BaseInteriorStep In m_steps
-                oStep.Serialize(writer, SETTINGS_VERSION)
-            Next
-        End Using
+        WizardSettings.Save(sSettingsFile, m_steps)
     End Sub
 End Class
 End Namespace

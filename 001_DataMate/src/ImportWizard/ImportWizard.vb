@@ -1,5 +1,3 @@
-Imports System.IO
-
 Namespace ImportWizard
 ''' <summary>
 ''' Imports a text file into a table of the connection: file and format, table and columns,
@@ -7,11 +5,6 @@ Namespace ImportWizard
 ''' </summary>
 Friend Class ImportWizard
     Inherits TSWizards.BaseWizard
-
-    ''' <summary>
-    ''' The version that ImportStep4.ImportFileDef reads first.
-    ''' </summary>
-    Private Const SETTINGS_VERSION As Short = 1
 
     Friend ReadOnly Conn As DbConn
     Private m_steps() As TSWizards.BaseInteriorStep
@@ -32,16 +25,8 @@ Friend Class ImportWizard
         AddStep("ImportStep4", m_steps(3))
     End Sub
 
-    ''' <summary>
-    ''' Writes the version, then what each step saves.
-    ''' </summary>
     Protected Overrides Sub SaveSettingsClicked(ByVal sSettingsFile As String)
-        Using writer As New BinaryWriter(File.Create(sSettingsFile))
-            writer.Write(SETTINGS_VERSION)
-            For Each oStep As TSWizards.BaseInteriorStep In m_steps
-                oStep.Serialize(writer, SETTINGS_VERSION)
-            Next
-        End Using
+        WizardSettings.Save(sSettingsFile, m_steps)
     End Sub
 
     ''' <summary>
