@@ -62,21 +62,26 @@ Public Class ExportTests
                                                             Dim cols As List(Of ExportColumnAttributes) = UiDriver.Ctl(Of ListBox)(s2, "lstExportCols").Items.Cast(Of ExportColumnAttributes)().ToList()
                                                             cols(0).FixedLength = 3UI
                                                             cols(1).FixedLength = 3UI
+                                                            UiDriver.Ctl(Of ListBox)(s2, "lstExportCols").SelectedIndex = 1
+                                                            UiDriver.Click(s2, "btnColUp")
                                                         End Sub)
         End Using
         Dim nl As String = Environment.NewLine
-        Assert.Equal("1  car" & nl & "2  car" & nl & "3  car" & nl, File.ReadAllText(outFile))
+        Assert.Equal("car1  " & nl & "car2  " & nl & "car3  " & nl, File.ReadAllText(outFile))
     End Sub
 
     <Fact>
     Public Sub SavedSettingsExportTheSameFileAgain()
         Dim outFile As String = TestDb.NewPath(".csv")
         Dim settingsFile As String = TestDb.NewPath(".exs")
+        Dim otherBoxEnabled As Boolean
         Using ui As New UiDriver(), main As New MainFrm()
             Dim frm As SqlFrm = ShowResult(ui, main)
             Export(ui, frm, Sub(s1)
                                 UiDriver.SetText(s1, "textBox2", outFile)
-                                UiDriver.Check(s1, "radioButton8")
+                                UiDriver.Check(s1, "radioButton9")
+                                otherBoxEnabled = UiDriver.Ctl(Of TextBox)(s1, "textBox4").Enabled
+                                UiDriver.SetText(s1, "textBox4", ";")
                             End Sub, Sub(s2) UiDriver.Ctl(Of CheckBox)(s2, "chkColNamesOn1stLine").Checked = True,
                    Sub(w)
                        ui.OnFileDialog(settingsFile)
@@ -88,6 +93,8 @@ Public Class ExportTests
             UiDriver.Find(Of ToolStrip)(frm).Items.OfType(Of ToolStripDropDownButton)().Single().DropDownItems("ToolStripMenuItem2").PerformClick()
             Assert.Equal(first, File.ReadAllBytes(outFile))
         End Using
+        Assert.True(otherBoxEnabled)
+        Assert.StartsWith("Id;Name", File.ReadAllText(outFile))
     End Sub
 
     <Fact>
