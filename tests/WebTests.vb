@@ -55,18 +55,14 @@ Public Class WebTests
     End Sub
 
     <Fact>
-    Public Sub TableShows10RowsAndMoreRowsBringsTheRest()
+    Public Sub UnlicensedTableShows10RowsAndNoMoreRows()
         Using ui As New UiDriver(), main As New MainFrm()
             WebConnect(ui, main)
             Dim frm As SqlFrm = LastSqlFrm()
             RunText(frm, "table T")
             Assert.Equal(10, Grid(frm).Rows.Count)
-            Dim more As ToolStripItem = UiDriver.Find(Of ToolStrip)(frm).Items("btnMoreRows")
-            Assert.True(more.Enabled)
-            more.PerformClick()
-            Assert.Equal(5, Grid(frm).Rows.Count)
-            Assert.Equal("n15", Grid(frm).Rows(4).Cells("Name").Value)
-            Assert.False(more.Enabled)
+            Assert.Equal("n10", Grid(frm).Rows(9).Cells("Name").Value)
+            Assert.False(UiDriver.Find(Of ToolStrip)(frm).Items("btnMoreRows").Enabled)
         End Using
     End Sub
 

@@ -264,9 +264,7 @@ Public Class SqlFrm
                     grid.Rows.RemoveRange(N, c - N)
                 End If
 
-            End If
-            ' More rows stay on the server while the connection says so, licensed or not.
-            If Me.DbConn.ConnectionType = DataMate.DbConnectionType.SqlWeb Then
+            ElseIf Me.DbConn.ConnectionType = DataMate.DbConnectionType.SqlWeb Then
                 ' A SqlWeb connection type is taken to mean the connection is a WebDbConn.
                 Dim webConn As WebDbConn = TryCast(Me.DbConn, WebDbConn)
                 btnMoreRows.Enabled = webConn.HasMoreRows
