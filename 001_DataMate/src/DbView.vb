@@ -31,7 +31,10 @@ Friend Class DbView
     ''' and its views. The connection node stays when reading the catalog fails.
     ''' </summary>
     Friend Function AddConnection(ByVal conn As DbConn) As TreeNode
-        Dim connNode As TreeNode = GetConnectionsNode().Nodes.Add(If(String.IsNullOrEmpty(conn.ConnectionName), conn.ToString(), conn.ConnectionName))
+        Dim sText As String = If(String.IsNullOrEmpty(conn.ConnectionName), conn.ToString(), conn.ConnectionName)
+        ' A connection string typed into the Connect dialog may name no database.
+        If String.IsNullOrEmpty(sText) Then sText = If(conn.DbConnection Is Nothing, conn.ConnectionString, conn.DbConnection.ConnectionString)
+        Dim connNode As TreeNode = GetConnectionsNode().Nodes.Add(sText)
         connNode.Tag = New NodeInfo With {.NodeType = NodeType.Connection, .Tag = conn}
         GetConnectionsNode().Expand()
 

@@ -135,13 +135,6 @@ Public Class MainFrm
     End Function
 
     ''' <summary>
-    ''' A right click selects the node, so the context menu acts on it.
-    ''' </summary>
-    Private Sub DbView_NodeMouseClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs) Handles DbView.NodeMouseClick
-        DbView.SelectedNode = e.Node
-    End Sub
-
-    ''' <summary>
     ''' A double click on a table opens it in a SQL window.
     ''' </summary>
     Private Sub DbView_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs) Handles DbView.NodeMouseDoubleClick
@@ -152,9 +145,11 @@ Public Class MainFrm
 
     ''' <summary>
     ''' The SQL window and the import act on the connection of the selected node, the table copy on
-    ''' a selected table.
+    ''' a selected table. The node under the mouse is selected first, so the menu acts on it.
     ''' </summary>
     Private Sub ctxTree_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ctxTree.Opening
+        Dim node As TreeNode = DbView.GetNodeAt(DbView.PointToClient(Control.MousePosition))
+        If node IsNot Nothing Then DbView.SelectedNode = node
         Dim eType As NodeType = TypeOfNode(DbView.SelectedNode)
         mnuSqlWindow.Enabled = eType > NodeType.Connections
         mnuImport.Enabled = eType > NodeType.Connections
