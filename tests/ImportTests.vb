@@ -39,6 +39,7 @@ Public Class ImportTests
                              UiDriver.Ctl(Of ComboBox)(w, "CmbTableName").Text = "People"
                              ImportCols(w)(0).DbType = "TEXT"
                              ImportCols(w)(1).DbType = "INTEGER"
+                             ImportCols(w)(2).DbType = "REAL"
                              UiDriver.Click(w, "next")
                              UiDriver.Click(w, "next")
                              more(w)
@@ -48,7 +49,7 @@ Public Class ImportTests
 
     Private Shared Function NewCsv() As String
         Dim csv As String = TestDb.NewPath(".csv")
-        File.WriteAllText(csv, "Name,Age" & vbLf & "Ann,31" & vbLf & "Bob,42" & vbLf)
+        File.WriteAllText(csv, "Name,Age,Height" & vbLf & "Ann,31,1.68" & vbLf & "Bob,42,1.80" & vbLf)
         Return csv
     End Function
 
@@ -58,11 +59,13 @@ Public Class ImportTests
             Dim conn As DbConn = Connect(ui, main)
             ImportCsvIntoNewTable(ui, main, NewCsv(), Sub(w)
                                                       End Sub)
-            Dim dt As DataTable = conn.Execute("SELECT Name, Age, typeof(Age) FROM People ORDER BY Name", False)
+            Dim dt As DataTable = conn.Execute("SELECT Name, Age, typeof(Age), CAST(Height AS TEXT) FROM People ORDER BY Name", False)
             Assert.Equal(2, dt.Rows.Count)
             Assert.Equal("Bob", dt.Rows(1)(0))
             Assert.Equal(42L, dt.Rows(1)(1))
             Assert.Equal("integer", dt.Rows(1)(2))
+            Assert.Equal("1.68", dt.Rows(0)(3))
+            Assert.Equal("1.8", dt.Rows(1)(3))
         End Using
     End Sub
 

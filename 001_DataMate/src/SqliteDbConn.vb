@@ -200,6 +200,18 @@ Friend Class SqliteDbConn
     '---------------------------------------------------------------
     Friend Overrides Function GetDbTypeFromFieldType(ByVal sDbType As String) As DbType
         '---------------------------------------------------------------
+        ' SQLite stores REAL, INTEGER and TEXT values, and ConvertToDbType converts only the types
+        ' that it lists, so the other types are stored as the nearest of these.
+        Select Case MyBase.GetDbTypeFromFieldType(sDbType)
+            Case DbType.Single, DbType.Decimal
+                Return DbType.Double
+
+            Case DbType.Byte
+                Return DbType.Int16
+
+            Case DbType.Guid
+                Return DbType.String
+        End Select
 		Return MyBase.GetDbTypeFromFieldType(sDbType)
     End Function
 
