@@ -92,9 +92,19 @@ Public Class ExportTests
             ui.OnFileDialog(settingsFile)
             UiDriver.Find(Of ToolStrip)(frm).Items.OfType(Of ToolStripDropDownButton)().Single().DropDownItems("ToolStripMenuItem2").PerformClick()
             Assert.Equal(first, File.ReadAllBytes(outFile))
+            ' The wizard's own Load Settings... exports another result in the saved format.
+            UiDriver.Ctl(Of Fireball.Windows.Forms.CodeEditorControl)(frm, "CodeEditor").Document.Text = "SELECT Id, Name FROM T WHERE Id > 1"
+            UiDriver.PressKeys(frm, Keys.Control Or Keys.E)
+            ui.OnShown(Of ExportWizard.ExportWizard)(Sub(w)
+                                                         ui.OnFileDialog(settingsFile)
+                                                         UiDriver.Click(w, "BtnLoadSettings")
+                                                         UiDriver.Click(w, "cancel")
+                                                     End Sub)
+            UiDriver.Find(Of ToolStrip)(frm).Items.OfType(Of ToolStripDropDownButton)().Single().DropDownItems("ToolStripMenuItem1").PerformClick()
         End Using
         Assert.True(otherBoxEnabled)
-        Assert.StartsWith("Id;Name", File.ReadAllText(outFile))
+        Dim nl As String = Environment.NewLine
+        Assert.Equal("Id;Name" & nl & "2;car2" & nl & "3;car3" & nl, File.ReadAllText(outFile))
     End Sub
 
     <Fact>

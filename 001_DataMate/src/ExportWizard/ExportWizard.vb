@@ -41,5 +41,16 @@ Friend Class ExportWizard
     Protected Overrides Sub SaveSettingsClicked(ByVal sSettingsFile As String)
         WizardSettings.Save(sSettingsFile, m_steps)
     End Sub
+
+    ''' <summary>
+    ''' Exports at once what the settings file describes.
+    ''' </summary>
+    Protected Overrides Sub LoadSettingsClicked(ByVal sSettingsFile As String)
+        Try
+            DirectCast(m_steps(3), ExportStep4).ExportFileDef(sSettingsFile, False)
+        Catch ex As Exception
+            MessageBox.Show(Me, ex.Message, Nothing, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End Try
+    End Sub
 End Class
 End Namespace
