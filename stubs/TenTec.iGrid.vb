@@ -446,7 +446,7 @@ Namespace TenTec.Windows.iGridLib
         Inherits Control
         Implements ISupportInitialize
 
-        Private WithEvents m_dgv As New DataGridView With {
+        Private WithEvents m_dgv As New GridView With {
             .Dock = DockStyle.Fill, .AllowUserToAddRows = False, .AllowUserToDeleteRows = False,
             .SelectionMode = DataGridViewSelectionMode.RowHeaderSelect, .EditMode = DataGridViewEditMode.EditProgrammatically}
         Private m_nCurRow As Integer = -1
@@ -611,10 +611,27 @@ Namespace TenTec.Windows.iGridLib
 
 #Region "DataGridView events raised as the grid's own"
 
-        Private Sub OnDgvCellMouseDown(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs) Handles m_dgv.CellMouseDown
-            If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
-                RaiseEvent CellMouseDown(Me, New iGCellMouseDownEventArgs With {.RowIndex = e.RowIndex, .ColIndex = e.ColumnIndex, .Button = e.Button})
-            End If
+        ''' <summary>
+        ''' The DataGridView of the grid: a mouse down on a cell is raised as the grid's CellMouseDown
+        ''' before the DataGridView acts on it, and a handler's DoDefault = False leaves the current
+        ''' cell and the selection as they are.
+        ''' </summary>
+        Private Class GridView
+            Inherits DataGridView
+
+            Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
+                Dim hit As HitTestInfo = HitTest(e.X, e.Y)
+                If hit.Type = DataGridViewHitTestType.Cell Then
+                    Dim args As New iGCellMouseDownEventArgs With {.RowIndex = hit.RowIndex, .ColIndex = hit.ColumnIndex, .Button = e.Button}
+                    DirectCast(Parent, iGrid).RaiseCellMouseDown(args)
+                    If Not args.DoDefault Then Return
+                End If
+                MyBase.OnMouseDown(e)
+            End Sub
+        End Class
+
+        Private Sub RaiseCellMouseDown(ByVal e As iGCellMouseDownEventArgs)
+            RaiseEvent CellMouseDown(Me, e)
         End Sub
 
         Private Sub OnDgvCellMouseUp(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs) Handles m_dgv.CellMouseUp

@@ -85,18 +85,31 @@ Public Class SqlWindowTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A right click on a cell of the selection, then Copy: first selected cells, then selected rows.
+    ''' </summary>
     <Fact>
-    Public Sub CopyPutsTheSelectedCellsOnTheClipboardTabSeparated()
+    Public Sub RightClickCopyPutsTheSelectedCellsOrRowsOnTheClipboardTabSeparated()
         Using ui As New UiDriver(), main As New MainFrm()
             ConnectSqlite(ui, main, NewCarsDb())
             Dim frm As SqlFrm = LastSqlFrm()
-            RunText(frm, "SELECT Id, Name FROM T WHERE Id <= 2")
+            RunText(frm, "SELECT Id, Name FROM T WHERE Id <= 3")
+            Dim rightClickCopy As Action = Sub()
+                                               Dim cell As Drawing.Rectangle = Cells(frm).GetCellDisplayRectangle(1, 1, False)
+                                               GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Cells(frm), New Object() {New MouseEventArgs(MouseButtons.Right, 1, cell.X + 2, cell.Y + 2, 0)})
+                                               Grid(frm).ContextMenuStrip.Items(S.MenuItemCopy).PerformClick()
+                                           End Sub
             Cells(frm).ClearSelection()
             For Each c As DataGridViewCell In {Cells(frm)(0, 0), Cells(frm)(1, 0), Cells(frm)(0, 1), Cells(frm)(1, 1)}
                 c.Selected = True
             Next
-            Grid(frm).ContextMenuStrip.Items(S.MenuItemCopy).PerformClick()
+            rightClickCopy()
             Assert.Equal("1" & vbTab & "car1" & vbCrLf & "2" & vbTab & "car2", Clipboard.GetText())
+            For r As Integer = 0 To 2
+                Cells(frm).Rows(r).Selected = True
+            Next
+            rightClickCopy()
+            Assert.Equal("1" & vbTab & "car1" & vbCrLf & "2" & vbTab & "car2" & vbCrLf & "3" & vbTab & "car3", Clipboard.GetText())
         End Using
     End Sub
 

@@ -42,15 +42,15 @@ Public Class SelectAddInFrm
     End Sub
 
     ''' <summary>
-    ''' Without a picked class the dialog stays open.
+    ''' Without a picked class the dialog stays open; with one it closes with OK.
     ''' </summary>
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
         If lstClasses.SelectedItem Is Nothing Then
             MessageBox.Show(Me, My.Resources.AddInPickClass, Nothing, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            DialogResult = DialogResult.None
             Return
         End If
         SelectedAddIn = New AddIn With {.Asm = m_asm, .ClassName = CStr(lstClasses.SelectedItem)}
+        DialogResult = DialogResult.OK
     End Sub
 
 End Class
