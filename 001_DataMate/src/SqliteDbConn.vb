@@ -202,7 +202,8 @@ Friend Class SqliteDbConn
         '---------------------------------------------------------------
         ' SQLite stores REAL, INTEGER and TEXT values, and ConvertToDbType converts only the types
         ' that it lists, so the other types are stored as the nearest of these.
-        Select Case MyBase.GetDbTypeFromFieldType(sDbType)
+        Dim eType As DbType = MyBase.GetDbTypeFromFieldType(sDbType)
+        Select Case eType
             Case DbType.Single, DbType.Decimal
                 Return DbType.Double
 
@@ -212,7 +213,7 @@ Friend Class SqliteDbConn
             Case DbType.Guid
                 Return DbType.String
         End Select
-		Return MyBase.GetDbTypeFromFieldType(sDbType)
+		Return eType
     End Function
 
 
