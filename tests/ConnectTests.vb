@@ -83,4 +83,21 @@ Public Class ConnectTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A pasted timeout that is no number, and Yes to saving an unnamed entry on Cancel, get
+    ''' messages.
+    ''' </summary>
+    <Fact>
+    Public Sub ABadTimeoutOrAnUnnamedSaveGetsAMessage()
+        Using ui As New UiDriver(), dlg As New ConnectFrm()
+            dlg.Show()
+            UiDriver.Check(dlg, "rdbctlSqlServer")
+            UiDriver.SetText(dlg, "txtTimeout", "1x")
+            Assert.Contains(ui.Messages, Function(m) m.Contains("format"))
+            UiDriver.SetText(dlg, "txtTimeout", "5")
+            UiDriver.Click(dlg, "btnCancel")
+            Assert.Contains(DataMate.My.Resources.STR_NoConnName, ui.Messages)
+        End Using
+    End Sub
+
 End Class

@@ -53,12 +53,15 @@ Public Class CopyTableTests
         Dim target As DbConn = Nothing
         Using ui As New UiDriver(), main As New MainFrm()
             Dim frm As SqlFrm = ConnectBoth(ui, main, target)
+            ' Exist, the start of the name Existing, is still a new table.
             CopyResult(ui, frm, "SELECT Id, Name FROM T", Sub(step2)
-                                                                UiDriver.Ctl(Of ComboBox)(step2, "cmbDstTable").Text = "Copied"
+                                                                UiDriver.Ctl(Of ComboBox)(step2, "cmbDstTable").Text = "Exist"
                                                                 ImportCols(step2)(0).DbType = "INTEGER"
                                                                 ImportCols(step2)(1).DbType = "TEXT"
+                                                                UiDriver.Ctl(Of ListBox)(step2, "listImportCols").SelectedIndex = -1
+                                                                UiDriver.Click(step2, "btnMoveDownCol")
                                                             End Sub)
-            Dim dt As DataTable = target.Execute("SELECT Id, Name FROM Copied ORDER BY Id", False)
+            Dim dt As DataTable = target.Execute("SELECT Id, Name FROM Exist ORDER BY Id", False)
             Assert.Equal(20, dt.Rows.Count)
             Assert.Equal("car7", dt.Rows(6)("Name"))
             Assert.Contains(DataMate.My.Resources.English.Strings.COPY_TABLE_SUCCEEDED, ui.Messages)
@@ -82,6 +85,12 @@ Public Class CopyTableTests
             Assert.Equal("car3", dt.Rows(0)("Label"))
             Assert.Equal(3L, dt.Rows(0)("Num"))
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub ANewTableKeepsTheLengthOfAnNVarCharColumn()
+        Dim col As New ColumnAttributes("Title", Nothing) With {.DbType = "NVARCHAR", .Length = 40}
+        Assert.Contains("[Title] NVARCHAR(40)", New SqlServerCeDbConn().GetCreateTableSql("Books", New List(Of ColumnAttributes) From {col}))
     End Sub
 
     <Fact>

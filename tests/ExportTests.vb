@@ -62,6 +62,8 @@ Public Class ExportTests
                                                             Dim cols As List(Of ExportColumnAttributes) = UiDriver.Ctl(Of ListBox)(s2, "lstExportCols").Items.Cast(Of ExportColumnAttributes)().ToList()
                                                             cols(0).FixedLength = 3UI
                                                             cols(1).FixedLength = 3UI
+                                                            UiDriver.Ctl(Of ListBox)(s2, "lstExportCols").SelectedIndex = -1
+                                                            UiDriver.Click(s2, "btnColDown")
                                                             UiDriver.Ctl(Of ListBox)(s2, "lstExportCols").SelectedIndex = 1
                                                             UiDriver.Click(s2, "btnColUp")
                                                         End Sub)

@@ -70,7 +70,7 @@ Public Class SqlWindowTests
     Public Sub SqlFileSavesAndOpensAgain()
         Dim sqlFile As String = TestDb.NewPath(".sql")
         Using ui As New UiDriver(), main As New MainFrm()
-            ConnectSqlite(ui, main, NewCarsDb())
+            Dim node As TreeNode = ConnectSqlite(ui, main, NewCarsDb())
             Dim frm As SqlFrm = LastSqlFrm()
             Editor(frm).Document.Text = "SELECT 42"
             ui.OnFileDialog(sqlFile)
@@ -82,6 +82,16 @@ Public Class SqlWindowTests
             ui.OnFileDialog(sqlFile)
             UiDriver.PressKeys(frm, Keys.Control Or Keys.O)
             Assert.Equal("SELECT 42", Editor(frm).Document.Text)
+
+            ' A new window closed with an edit, Yes to saving, then a cancelled file dialog stays.
+            main.DbView.SelectedNode = node
+            main.DbView.ContextMenuStrip.Items("mnuSqlWindow").PerformClick()
+            Dim unsaved As SqlFrm = LastSqlFrm()
+            UiDriver.Find(Of TextBox)(Editor(unsaved)).Text = "SELECT 43"
+            ui.OnFileDialog(Nothing)
+            unsaved.Close()
+            Assert.False(unsaved.IsDisposed)
+            Editor(unsaved).Document.Modified = False
         End Using
     End Sub
 

@@ -44,7 +44,9 @@ Friend Class UiDriver
                                   Try
                                       handler(f)
                                   Catch ex As Exception
+                                      ' Closed, so a failing step ends the test instead of leaving it waiting.
                                       Console.WriteLine("HANDLER: " & ex.ToString())
+                                      f.Close()
                                   End Try
                               End Sub)
             End If
@@ -52,13 +54,18 @@ Friend Class UiDriver
     End Sub
 
     ''' <summary>
-    ''' The next file dialog gets fileName typed into its name box and is confirmed.
+    ''' The next file dialog gets fileName typed into its name box and is confirmed; with Nothing
+    ''' it is cancelled.
     ''' </summary>
     Friend Sub OnFileDialog(ByVal fileName As String)
         Dim formType As Type = GetType(CommonDialog).GetNestedType("DialogForm", BindingFlags.NonPublic)
         m_handlers(formType) = Sub(f)
                                    Dim dlg As Object = formType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
                                    Dim fields As Func(Of String, Object) = Function(name) GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dlg)
+                                   If fileName Is Nothing Then
+                                       DirectCast(fields("cancelButton"), Button).PerformClick()
+                                       Return
+                                   End If
                                    DirectCast(fields("fileNameComboBox"), ComboBox).Text = fileName
                                    DirectCast(fields("openSaveButton"), Button).PerformClick()
                                End Sub

@@ -85,6 +85,22 @@ Public Class WebTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' The password boxes are masked. An edited user name counts as unsaved on Close, and Yes
+    ''' without a name gets the dialog's message.
+    ''' </summary>
+    <Fact>
+    Public Sub TheWebDialogMasksPasswordsAndAsksToSaveEdits()
+        Using ui As New UiDriver(), dlg As New WebConnectFrm()
+            dlg.Show()
+            Assert.Equal("*"c, UiDriver.Ctl(Of TextBox)(dlg, "m_HostPasswordTB").PasswordChar)
+            UiDriver.SetText(dlg, "m_UsernameTB", "sa")
+            UiDriver.Click(dlg, "m_CloseBtn")
+            Assert.Contains(DataMate.Properties.Resources.STR_SaveMsg, ui.Messages)
+            Assert.Contains(DataMate.My.Resources.STR_NoConnName, ui.Messages)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub NoServerShowsTheClientsError()
         Using ui As New UiDriver(), main As New MainFrm()

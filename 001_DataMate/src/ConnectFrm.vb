@@ -124,27 +124,34 @@ Public Class ConnectFrm
 
     Private Sub btnCancel_Click(ByVal sender As Object, _
         ByVal e As System.EventArgs) Handles btnCancel.Click
-        ' newConn lacks the loaded ID. Copying it makes SaveConn update the existing key, because
-        ' SaveConn only creates a key when ID < 0.
-        Dim newConn As New ConnectionInfo("")
-        CompileConnInfo(newConn)
-        newConn.ID = mConnInfo.ID
+        Try
+            ' newConn lacks the loaded ID. Copying it makes SaveConn update the existing key,
+            ' because SaveConn only creates a key when ID < 0.
+            Dim newConn As New ConnectionInfo("")
+            CompileConnInfo(newConn)
+            newConn.ID = mConnInfo.ID
 
-        If Not mConnInfo.Equals(newConn) Then
-            Dim res As DialogResult = _
-                MessageBox.Show(Me, My.Resources.STR_SaveMsg, vbNullString, _
-                    MessageBoxButtons.YesNoCancel, MessageBoxIcon.Exclamation)
-            If res = Windows.Forms.DialogResult.Yes Then
-                SaveConn(newConn)
-            ElseIf res = Windows.Forms.DialogResult.Cancel Then
-                ' btnCancel carries DialogResult Cancel, which would close the modal dialog after
-                ' this handler. Resetting to None keeps it open.
-                Me.DialogResult = Windows.Forms.DialogResult.None
-                Return
+            If Not mConnInfo.Equals(newConn) Then
+                Dim res As DialogResult = _
+                    MessageBox.Show(Me, My.Resources.STR_SaveMsg, vbNullString, _
+                        MessageBoxButtons.YesNoCancel, MessageBoxIcon.Exclamation)
+                If res = Windows.Forms.DialogResult.Yes Then
+                    SaveConn(newConn)
+                ElseIf res = Windows.Forms.DialogResult.Cancel Then
+                    ' btnCancel carries DialogResult Cancel, which would close the modal dialog
+                    ' after this handler. Resetting to None keeps it open.
+                    Me.DialogResult = Windows.Forms.DialogResult.None
+                    Return
+                End If
             End If
-        End If
 
-        Me.Close()
+            Me.Close()
+        Catch exp As Exception
+            ' A failed save keeps the dialog open, as Cancel does.
+            Me.DialogResult = Windows.Forms.DialogResult.None
+            MessageBox.Show(Me, exp.Message, vbNullString, _
+                MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End Try
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, _
@@ -424,11 +431,17 @@ Public Class ConnectFrm
     End Sub
 
     Private Sub txtTimeout_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTimeout.TextChanged
-        If DbConn IsNot Nothing Then
-            DbConn.Timeout = GetTimeout()
+        ' Typed letters are dropped, but pasted text can still fail to parse.
+        Try
+            If DbConn IsNot Nothing Then
+                DbConn.Timeout = GetTimeout()
 
-            txtConnectionString.Text = DbConn.ConnectionString
-        End If
+                txtConnectionString.Text = DbConn.ConnectionString
+            End If
+        Catch exp As Exception
+            MessageBox.Show(Me, exp.Message, vbNullString, _
+                MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        End Try
     End Sub
 #End Region
 
@@ -553,8 +566,9 @@ Public Class ConnectFrm
         reg.SetValue(keyident, "SQLITEENC", RegDataTypeEnum.Int32, False, CInt(mConnInfo.SqliteEncoding))
 
         ' An unlisted name is added. If the entry had a different earlier name, this is a rename:
-        ' the old item is removed and the key renamed.
-        If cboConnName.FindString(mConnInfo.ConnName) < 0 Then
+        ' the old item is removed and the key renamed. Only the whole name, in any case, counts as
+        ' listed.
+        If cboConnName.FindStringExact(mConnInfo.ConnName) < 0 Then
             cboConnName.Items.Add(mConnInfo.ConnName)
             If Not String.IsNullOrEmpty(oldConnName) AndAlso _
                 (String.Compare(oldConnName, mConnInfo.ConnName) <> 0) Then

@@ -90,8 +90,11 @@ Class ConnectionInfo
               Me.SqliteEncoding = o.SqliteEncoding
    End Function
 
+   ''' <summary>
+   ''' Built from the name under the same case rule as Equals, so equal entries hash alike.
+   ''' </summary>
    Public Overrides Function GetHashCode() As Integer
-       Return MyBase.GetHashCode()
+       Return StringComparer.CurrentCultureIgnoreCase.GetHashCode(If(Me.ConnName, ""))
    End Function
 
 End Class

@@ -66,8 +66,8 @@ Friend MustInherit Class DbConn
     End Sub
 
     Friend Overridable Function GetDbTypes() As String()
-        ' These are the names offered for new columns. CHAR, NCHAR, VARCHAR, BINARY and VARBINARY
-        ' get a length suffix in GetCreateTableSql.
+        ' These are the names offered for new columns. CHAR, NCHAR, VARCHAR, NVARCHAR, BINARY and
+        ' VARBINARY get a length suffix in GetCreateTableSql.
         Return New String() {"CHAR", "NCHAR", _
                              "VARCHAR", "NVARCHAR", _
                              "BINARY", "VARBINARY", _
@@ -117,6 +117,7 @@ Friend MustInherit Class DbConn
             If (((String.Compare(ca.DbType, "CHAR", True) = 0) OrElse _
                 (String.Compare(ca.DbType, "NCHAR", True) = 0) OrElse _
                 (String.Compare(ca.DbType, "VARCHAR", True) = 0) OrElse _
+                (String.Compare(ca.DbType, "NVARCHAR", True) = 0) OrElse _
                 (String.Compare(ca.DbType, "VARCHARN", True) = 0)) OrElse _
                 (String.Compare(ca.DbType, "BINARY", True) = 0) OrElse _
                 (String.Compare(ca.DbType, "VARBINARY", True) = 0)) Then

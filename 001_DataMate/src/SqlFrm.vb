@@ -486,7 +486,9 @@ Public Class SqlFrm
 
             If ret = Windows.Forms.DialogResult.Yes Then
                 SaveFile()
-                CodeEditor.Document.Modified = False
+                ' SaveFile clears Modified only once the file is written, so a cancelled or
+                ' failed save keeps the form open.
+                e.Cancel = CodeEditor.Document.Modified
             ElseIf ret = Windows.Forms.DialogResult.Cancel Then
                 ' No closes without saving, and Cancel keeps the form open.
                 e.Cancel = True
@@ -580,6 +582,9 @@ Public Class SqlFrm
     Private Sub RemoveRow()
         Dim n As Integer = editRowIndex
         editRowIndex = -1
+        ' The discarded row leaves dt as well, so the next Update does not insert it.
+        If NewRow IsNot Nothing Then dt.Rows.Remove(NewRow)
+        NewRow = Nothing
         grid.Rows.RemoveAt(n)
     End Sub
 

@@ -132,6 +132,7 @@ Partial Class WebConnectFrm
         '
         Me.m_HostPasswordTB.Location = New System.Drawing.Point(163, 167)
         Me.m_HostPasswordTB.Name = "m_HostPasswordTB"
+        Me.m_HostPasswordTB.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.m_HostPasswordTB.Size = New System.Drawing.Size(123, 22)
         Me.m_HostPasswordTB.TabIndex = 19
         '
@@ -328,6 +329,7 @@ Partial Class WebConnectFrm
         '
         Me.m_PasswordTB.Location = New System.Drawing.Point(266, 99)
         Me.m_PasswordTB.Name = "m_PasswordTB"
+        Me.m_PasswordTB.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
         Me.m_PasswordTB.Size = New System.Drawing.Size(205, 22)
         Me.m_PasswordTB.TabIndex = 38
         AddHandler Me.m_PasswordTB.TextChanged, AddressOf Me.OnTextChanged_Password

@@ -26,6 +26,12 @@ Public Class WebConnectFrm
     ''' </summary>
     Private m_curConnInfo As WebConnectionInfo = New WebConnectionInfo(Nothing)
 
+    ''' <summary>
+    ''' Follows the database, server, user and password boxes as they are typed, for BuildConnStr.
+    ''' SetUIArgs starts it from m_curConnInfo, which keeps the loaded values.
+    ''' </summary>
+    Private m_boxConnInfo As WebConnectionInfo = New WebConnectionInfo(Nothing)
+
     Private m_infoStr As StringBuilder = New StringBuilder()
 
     Public Sub New()
@@ -195,9 +201,9 @@ _e:
         rdb.SetValue(rse, My.Resources.REGENTRY_UseAsp, RegDataTypeEnum.REG_BINARY, False, m_curConnInfo.UseAsp)
         rdb.SetValue(rse, My.Resources.REGENTRY_UseSSL, RegDataTypeEnum.REG_BINARY, False, m_curConnInfo.UseSSL)
 
-        ' FindString matches by prefix and ignores case, so a name that begins an existing entry
-        ' counts as already listed and skips both the add and the rename.
-        If (m_ConnCB.FindString(m_curConnInfo.ConnName) < 0) Then
+        ' FindStringExact ignores case, so only the same name counts as already listed and skips
+        ' both the add and the rename.
+        If (m_ConnCB.FindStringExact(m_curConnInfo.ConnName) < 0) Then
             m_ConnCB.Items.Add(m_curConnInfo.ConnName)
             ' Only an entry that already had a different name is renamed. A first save under a new
             ' name just adds it.
@@ -279,6 +285,7 @@ _e:
     Private Sub SetUIArgs( _
         setConnName As Boolean _
     )
+        m_boxConnInfo.Assign(m_curConnInfo)
         If (setConnName) Then
             m_ConnCB.Text = m_curConnInfo.ConnName
         End If
@@ -644,25 +651,25 @@ _e:
         m_infoStr.Append(My.Resources.SQLWEB_ConnStrTag)
         m_infoStr.Append(My.Resources.SQLWEB_Provider)
 
-        If (Not String.IsNullOrEmpty(m_curConnInfo.Server)) Then
-            m_infoStr.Append(m_curConnInfo.Server)
+        If (Not String.IsNullOrEmpty(m_boxConnInfo.Server)) Then
+            m_infoStr.Append(m_boxConnInfo.Server)
         Else
             m_infoStr.Append(My.Resources.STR_NoServer)
         End If
 
-        If (Not String.IsNullOrEmpty(m_curConnInfo.Database)) Then
+        If (Not String.IsNullOrEmpty(m_boxConnInfo.Database)) Then
             m_infoStr.Append(My.Resources.SQLWEB_DbnTag)
-            m_infoStr.Append(m_curConnInfo.Database)
+            m_infoStr.Append(m_boxConnInfo.Database)
         End If
 
-        If (Not String.IsNullOrEmpty(m_curConnInfo.Username)) Then
+        If (Not String.IsNullOrEmpty(m_boxConnInfo.Username)) Then
             m_infoStr.Append(My.Resources.SQLWEB_UidTag)
-            m_infoStr.Append(m_curConnInfo.Username)
+            m_infoStr.Append(m_boxConnInfo.Username)
         End If
 
-        If (Not String.IsNullOrEmpty(m_curConnInfo.Password)) Then
+        If (Not String.IsNullOrEmpty(m_boxConnInfo.Password)) Then
             m_infoStr.Append(My.Resources.SQLWEB_PwdTag)
-            m_infoStr.Append(m_curConnInfo.Password)
+            m_infoStr.Append(m_boxConnInfo.Password)
         End If
 
         Return m_infoStr.ToString()
@@ -672,9 +679,9 @@ _e:
         sender As Object, _
         e As EventArgs _
     )
-        ' These handlers write straight into m_curConnInfo, so it follows these boxes as they are
-        ' typed, not only on load or save.
-        m_curConnInfo.Database = m_DatabaseTB.Text.Trim()
+        ' These handlers write into m_boxConnInfo, so it follows these boxes as they are typed,
+        ' while m_curConnInfo keeps what was loaded or saved.
+        m_boxConnInfo.Database = m_DatabaseTB.Text.Trim()
         If (m_AspRB.Checked) Then
             m_ConnStrTB.Text = Me.BuildConnStr()
         End If
@@ -684,7 +691,7 @@ _e:
         sender As Object, _
         e As EventArgs _
     )
-        m_curConnInfo.Server = m_ServerTB.Text.Trim()
+        m_boxConnInfo.Server = m_ServerTB.Text.Trim()
         If (m_AspRB.Checked) Then
             m_ConnStrTB.Text = Me.BuildConnStr()
         End If
@@ -694,44 +701,59 @@ _e:
         sender As Object, _
         e As EventArgs _
     )
-        m_curConnInfo.Username = m_UsernameTB.Text.Trim()
+        m_boxConnInfo.Username = m_UsernameTB.Text.Trim()
     End Sub
 
     Private Sub OnTextChanged_Password( _
         sender As Object, _
         e As EventArgs _
     )
-        m_curConnInfo.Password = m_PasswordTB.Text.Trim()
+        m_boxConnInfo.Password = m_PasswordTB.Text.Trim()
     End Sub
 
     Private Sub OnClick_CloseBtn( _
         sender As Object, _
         e As EventArgs _
     )
-        Dim cinfo As WebConnectionInfo = New WebConnectionInfo("")
-        Me.GetUIArgs(cinfo)
-        cinfo.ID = m_curConnInfo.ID
+        Try
+            Dim cinfo As WebConnectionInfo = New WebConnectionInfo("")
+            Me.GetUIArgs(cinfo)
+            cinfo.ID = m_curConnInfo.ID
 
-        If (Not m_curConnInfo.Equals(cinfo)) Then
-            Dim ret As DialogResult = MessageBox.Show( _
+            If (Not m_curConnInfo.Equals(cinfo)) Then
+                Dim ret As DialogResult = MessageBox.Show( _
+                    Me, _
+                    (DataMate.Properties.Resources.STR_SaveMsg), _
+                    Nothing, _
+                    MessageBoxButtons.YesNoCancel, _
+                    MessageBoxIcon.Exclamation _
+                )
+
+                If (ret = DialogResult.Yes) Then
+                    Me.InternalAdd(cinfo)
+                ElseIf (ret = DialogResult.Cancel) Then
+                    ' m_CloseBtn carries DialogResult.Cancel, so the click has already set the
+                    ' form's result. Resetting it to None keeps the dialog open when the user
+                    ' cancels.
+                    Me.DialogResult = DialogResult.None
+                    Return
+                End If
+            End If
+
+            Me.Close()
+
+        Catch ex As System.Exception
+            ' A bad number or a failed save keeps the dialog open, as Cancel does.
+            Me.DialogResult = DialogResult.None
+            MessageBox.Show( _
                 Me, _
-                (DataMate.Properties.Resources.STR_SaveMsg), _
+                ex.Message, _
                 Nothing, _
-                MessageBoxButtons.YesNoCancel, _
+                MessageBoxButtons.OK, _
                 MessageBoxIcon.Exclamation _
             )
 
-            If (ret = DialogResult.Yes) Then
-                Me.InternalAdd(cinfo)
-            ElseIf (ret = DialogResult.Cancel) Then
-                ' m_CloseBtn carries DialogResult.Cancel, so the click has already set the form's
-                ' result. Resetting it to None keeps the dialog open when the user cancels.
-                Me.DialogResult = DialogResult.None
-                Return
-            End If
-        End If
-
-        Me.Close()
+        End Try
     End Sub
 
 End Class

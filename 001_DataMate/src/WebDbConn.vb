@@ -55,8 +55,7 @@ Friend Class WebDbConn
             m_conn.ProxyUser = info.ProxyUsername
             m_conn.ProxyPassword = info.ProxyPassword
         End If
-        Dim sHost As String = String.Format(If(info.UseSSL, My.Resources.SQLWEB_HttpsHost, My.Resources.SQLWEB_HttpHost), info.Hostname, info.ServerPort)
-        CheckReply(m_conn.Connect(sHost, info.ServerPath, info.ConnStr, info.Database, If(info.UseAsp, ServerTypeEnum.ASP, ServerTypeEnum.PHP),
+        CheckReply(m_conn.Connect(info.Hostname, info.ServerPath, info.ConnStr, info.Database, If(info.UseAsp, ServerTypeEnum.ASP, ServerTypeEnum.PHP),
                                   info.Username, info.Password, info.HostUsername, info.HostPassword, info.UseSSL, info.UseProxy))
         m_sConnStr = info.ConnStr
         m_nMaxRows = info.MaxRows

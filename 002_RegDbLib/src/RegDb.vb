@@ -284,8 +284,9 @@ Public Class RegDb
 
                 Dim oVal As Object = dt.Rows(0)(1)
 
-                If oVal Is Nothing Then
-                    Return oVal
+                ' Data stored as null comes back as DBNull, and is returned as Nothing.
+                If oVal Is Nothing OrElse IsDBNull(oVal) Then
+                    Return Nothing
                 End If
 
                 Dim baData As Byte() = DirectCast(oVal, Byte())
@@ -312,6 +313,9 @@ Public Class RegDb
 
                         Case RegDataTypeEnum.Single
                             oRet = br.ReadSingle()
+
+                        Case RegDataTypeEnum.Double
+                            oRet = br.ReadDouble()
 
                         Case RegDataTypeEnum.Binary
                             ' Binary data is returned as the stored array, without going
@@ -528,7 +532,7 @@ Public Class RegDb
             Dim sName As String = DirectCast(Convert.ChangeType(dt.Rows(0)(1), GetType(String)), String)
 
             'Avoid rename of special keys
-            If sName(0) = "<"c OrElse sName(0) = "["c Then
+            If sName.Length > 0 AndAlso (sName(0) = "<"c OrElse sName(0) = "["c) Then
                 'Avoid the Root Key rename
                 If eParentID = RegKeyEnum.LocalMachine OrElse eParentID = RegKeyEnum.CurrentUser Then
                     Throw New Exception("Cannot rename Root Key")
@@ -574,7 +578,7 @@ Public Class RegDb
             Dim sName As String = DirectCast(Convert.ChangeType(dt.Rows(0)(1), GetType(String)), String)
 
             'Avoid delete of special keys
-            If sName(0) = "<"c OrElse sName(0) = "["c Then
+            If sName.Length > 0 AndAlso (sName(0) = "<"c OrElse sName(0) = "["c) Then
                 'Avoid the Root Key deletion
                 If eParentID = RegKeyEnum.LocalMachine OrElse eParentID = RegKeyEnum.CurrentUser Then
                     Throw New Exception("Cannot delete Root Key")

@@ -101,7 +101,7 @@ Namespace CopyTableWizard
 				lTbl = CStr(dr(lColumn))
 				lIdx = Me.cmbDstTable.Items.Add(New CmbDataTableHolder(lTbl))
 				If tableToSelect IsNot Nothing Then
-					' This match is exact and case-sensitive, unlike the FindString lookups.
+					' This match is exact and case-sensitive, unlike the FindStringExact lookups.
 					If String.Compare(lTbl, tableToSelect) = 0 Then lSetIdx = lIdx
 				End If
 			Next
@@ -115,13 +115,13 @@ Namespace CopyTableWizard
 		End Sub
 		
 		Private Sub cmbDstTable_Leave(ByVal sender As Object, ByVal e As EventArgs)
-			' FindString does a case-insensitive prefix match, so typing "ord" selects an existing
-			' "Orders" rather than being treated as a new table.
+			' FindStringExact ignores case, so typing "orders" selects an existing "Orders" rather
+			' than being treated as a new table, while "ord" stays a new table.
 			Dim lIsNewTable As Boolean = Me.cmbDstTable.SelectedIndex < 0
 			If lIsNewTable Then
 				Dim lTbl As String = Me.cmbDstTable.Text.Trim
 				If lTbl.Length > 0 Then
-					Dim lItemIdx As Integer = Me.cmbDstTable.FindString(lTbl)
+					Dim lItemIdx As Integer = Me.cmbDstTable.FindStringExact(lTbl)
 					If lItemIdx > -1 Then
 						Me.cmbDstTable.SelectedIndex = lItemIdx
 						lIsNewTable = False
@@ -202,7 +202,8 @@ Namespace CopyTableWizard
 		Private Sub btnMoveDownCol_Click(ByVal sender As Object, ByVal e As EventArgs)
 			' Move Down Was Clicked.
 			Dim lSelIdx As Integer = Me.listImportCols.SelectedIndex
-			If lSelIdx < Me.listImportCols.Items.Count - 1 Then
+			' The bottom item, or no selection, cannot move down.
+			If lSelIdx > -1 AndAlso lSelIdx < Me.listImportCols.Items.Count - 1 Then
 				Dim c1 As Object = Me.listImportCols.Items.Item(lSelIdx)
 				Me.listImportCols.Items.RemoveAt(lSelIdx)
 				Me.listImportCols.Items.Insert(lSelIdx + 1, c1)
@@ -212,12 +213,12 @@ Namespace CopyTableWizard
 		
 		Friend ReadOnly Property IsNewTable() As Boolean
 			Get
-				' This uses the same prefix rule as the Leave handler: text counts as new only
-				' when no listed table starts with it.
+				' This uses the same rule as the Leave handler: text counts as new only when no
+				' listed table has that name.
 				Dim lNewTbl As Boolean = Me.cmbDstTable.SelectedIndex < 0
 				Dim lTblName As String = Me.cmbDstTable.Text
 				If lNewTbl AndAlso lTblName.Length > 0 Then
-					Dim lItemIdx As Integer = Me.cmbDstTable.FindString(lTblName)
+					Dim lItemIdx As Integer = Me.cmbDstTable.FindStringExact(lTblName)
 					If lItemIdx > -1 Then lNewTbl = False
 				End If
 				Return lNewTbl

@@ -39,7 +39,7 @@ Friend Class ExportStep1
                     Me.QuoteChar = "'"
                 ElseIf (Me.radioButton6.Checked) Then
                     Dim quote As String = Me.textBox3.Text.Trim()
-                    If (quote.Length = 0) Then _
+                    If (quote.Length = 0) AndAlso Me.FileType = FileTypeEnum.Delimited Then _
                         Throw New Exception(UiStrings.QuoteCharRequiredMessage)
                     Me.QuoteChar = quote
                 End If
@@ -50,7 +50,7 @@ Friend Class ExportStep1
                 Me.DelimChar = ","
             ElseIf (Me.radioButton9.Checked) Then
                 Dim delim As String = Me.textBox4.Text.Trim()
-                If (delim.Length = 0) Then _
+                If (delim.Length = 0) AndAlso Me.FileType = FileTypeEnum.Delimited Then _
                     Throw New Exception(UiStrings.DelimCharRequiredMessage)
                 Me.DelimChar = delim
             End If

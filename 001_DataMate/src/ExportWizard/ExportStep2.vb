@@ -87,8 +87,8 @@ Friend Class ExportStep2
         ' moves.
         Dim iSelectedIndex As Integer = lstExportCols.SelectedIndex
 
-        ' The last item cannot move down.
-        If iSelectedIndex < lstExportCols.Items.Count - 1 Then
+        ' The last item, or no selection (-1), cannot move down.
+        If iSelectedIndex > -1 AndAlso iSelectedIndex < lstExportCols.Items.Count - 1 Then
             Dim obData As Object = lstExportCols.Items(iSelectedIndex)
             lstExportCols.Items.RemoveAt(iSelectedIndex)
 

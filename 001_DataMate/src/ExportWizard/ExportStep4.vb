@@ -207,6 +207,9 @@ Friend Class ExportStep4
                 ' closes the stream.
                 writer.Flush()
                 writer.Close()
+            ElseIf stream IsNot Nothing Then
+                ' Failed before the writer existed, so the stream is closed on its own.
+                stream.Close()
             End If
         End Try
 

@@ -30,6 +30,13 @@ Friend MustInherit Class FileImporter
         _reader = New StreamReader(sFileName, True)
     End Sub
 
+    ''' <summary>
+    ''' Closes the file, so it is not held open after the preview or the import.
+    ''' </summary>
+    Friend Sub Close()
+        _reader.Close()
+    End Sub
+
 
 End Class
 
@@ -60,15 +67,15 @@ Friend Class DelimitedFileImporter
 
             If bHasQuote Then
                 ' With a quote character, each field keeps only the text between its first and
-                ' second quote. For example, "ab" gives ab, and a field with no quote at all
-                ' becomes "".
+                ' second quote. For example, "ab" gives ab, and a field with no quote at all is
+                ' kept as it is.
                 For i As Integer = 0 To rgs.Length - 1
                     Dim sTemp As String = rgs(i)
                     Dim rgTemp() As String = sTemp.Split(rgQuoteChar)
                     If rgTemp.Length > 1 Then
                         rgs(i) = rgTemp(1)
                     Else
-                        rgs(i) = ""
+                        rgs(i) = sTemp
                     End If
                 Next
 

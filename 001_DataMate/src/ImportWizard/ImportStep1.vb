@@ -112,12 +112,13 @@ Namespace ImportWizard
         ''' A preview happens only through the dialog; typing a path does not load one.
         ''' </summary>
         Private Sub btnSelectFile_Click(ByVal sender As Object, ByVal e As System.EventArgs)
-            Dim dlgOpen As New OpenFileDialog
-            dlgOpen.Title = ImportText.ImportStep1_FileDialogTitle
-            If dlgOpen.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                Me.txtFileName.Text = dlgOpen.FileName
-                ShowData(dlgOpen.FileName)
-            End If
+            Using dlgOpen As New OpenFileDialog
+                dlgOpen.Title = ImportText.ImportStep1_FileDialogTitle
+                If dlgOpen.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                    Me.txtFileName.Text = dlgOpen.FileName
+                    ShowData(dlgOpen.FileName)
+                End If
+            End Using
         End Sub
 
 

@@ -43,7 +43,9 @@ Partial Friend Class ImportStep2
             If LstImportCols.Items.Count = 0 Then Throw New Exception("No columns selected for importing! Please select at least 1 column.")
             UseColNamesFrom1stLine = ChkColNamesFrom1stLine.Checked
             CmbTableName.FindString(CmbTableName.Text)
-            ImportCols = New List(Of ColumnAttributes)(LstImportCols.Items.Count)
+            ' Filled apart and kept only when every column passes, so a failed check leaves the
+            ' header columns in ImportCols.
+            Dim cols As New List(Of ColumnAttributes)(LstImportCols.Items.Count)
             For i As Integer = 0 To LstImportCols.Items.Count - 1
                 Dim col As ImportColumnAttributes = DirectCast(LstImportCols.Items(i), ImportColumnAttributes)
                 ' A zero fixed length is rejected for every imported column, and for a skipped
@@ -53,11 +55,12 @@ Partial Friend Class ImportStep2
                     Throw New Exception("All columns in a fixed-length file, except the last one, need to have their fixed length specified.")
 
                 If String.IsNullOrEmpty(col.DbType) Then Throw New Exception(String.Format("No datatype specified for column {0}.", col.Name))
-                ImportCols.Add(DirectCast(col, ColumnAttributes))
+                cols.Add(DirectCast(col, ColumnAttributes))
             Next
+            ImportCols = cols
 
-            ' FindString matches by prefix, so typed text that begins an existing table name
-            ' counts as an existing table and gets no CREATE script.
+            ' Only typed text that names an existing table, in any case, counts as an existing table
+            ' and gets no CREATE script.
             If IsNewTable Then
                 CreateTableSql = Conn.GetCreateTableSql(TableName, ImportCols)
                 Dim frm As New CreateTableFrm(CreateTableSql)
@@ -144,36 +147,44 @@ Partial Friend Class ImportStep2
             If ImportCols Is Nothing Then
                 ImportCols = New List(Of ColumnAttributes)
                 Dim fileStep As ImportStep1 = TryCast(TryCast(Wizard, ImportWizard).GetStep("ImportStep1"), ImportStep1)
-                Using reader As New IO.StreamReader(fileStep.FileName, True)
-                    ' The header is the first line after SkipLines lines. For example, SkipLines =
-                    ' 2 reads the third line.
-                    Dim line As String = reader.ReadLine()
-                    For skip As Integer = 0 To fileStep.SkipLines - 1
-                        line = reader.ReadLine
-                        If line Is Nothing Then
-                            MessageBox.Show("The file does not have enough lines to skip!", Nothing, MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                            ' Clear the guard before the early return, or both change handlers
-                            ' would keep ignoring events.
-                            Updating = False
-                            Return
-                        End If
-                    Next
+                Try
+                    Using reader As New IO.StreamReader(fileStep.FileName, True)
+                        ' The header is the first line after SkipLines lines. For example,
+                        ' SkipLines = 2 reads the third line.
+                        Dim line As String = reader.ReadLine()
+                        For skip As Integer = 0 To fileStep.SkipLines - 1
+                            line = reader.ReadLine
+                            If line Is Nothing Then
+                                MessageBox.Show("The file does not have enough lines to skip!", Nothing, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                                ' Clear the guard before the early return, or both change handlers
+                                ' would keep ignoring events.
+                                Updating = False
+                                Return
+                            End If
+                        Next
 
-                    Dim fields() As String = line.Split(fileStep.DelimChar.ToCharArray())
-                    For Each field As String In fields
-                        If fileStep.ColumnQuoted Then
-                            Dim parts() As String = field.Split(fileStep.QuoteChar.ToCharArray())
-                            ' Splitting a quoted field such as "Name" on the quote char gives an
-                            ' empty part, then Name, then another empty part. An unquoted field
-                            ' yields a single part, which is used as is.
-                            Dim colName As String = If(parts.Length > 1, parts(1), parts(0))
-                            ImportCols.Add(New ImportColumnAttributes(colName, Conn.GetDbTypes(), Step1, Me))
-                        Else
-                            ImportCols.Add(New ImportColumnAttributes(field, Conn.GetDbTypes(), Step1, Me))
-                        End If
-                    Next
+                        Dim fields() As String = line.Split(fileStep.DelimChar.ToCharArray())
+                        For Each field As String In fields
+                            If fileStep.ColumnQuoted Then
+                                Dim parts() As String = field.Split(fileStep.QuoteChar.ToCharArray())
+                                ' Splitting a quoted field such as "Name" on the quote char gives an
+                                ' empty part, then Name, then another empty part. An unquoted field
+                                ' yields a single part, which is used as is.
+                                Dim colName As String = If(parts.Length > 1, parts(1), parts(0))
+                                ImportCols.Add(New ImportColumnAttributes(colName, Conn.GetDbTypes(), Step1, Me))
+                            Else
+                                ImportCols.Add(New ImportColumnAttributes(field, Conn.GetDbTypes(), Step1, Me))
+                            End If
+                        Next
 
-                End Using
+                    End Using
+                Catch ex As Exception
+                    ' An empty or unreadable file: nothing is kept, and the next check reads again.
+                    ImportCols = Nothing
+                    MessageBox.Show(ex.Message, Nothing, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Updating = False
+                    Return
+                End Try
             End If
             LstImportCols.Items.Clear()
             For Each col As ImportColumnAttributes In ImportCols
@@ -282,12 +293,12 @@ Partial Friend Class ImportStep2
     End Sub
 
     Private Sub CmbTableName_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
-        ' No selection plus text that matches no item by prefix means a new table. Only then can
-        ' columns be added, removed or reloaded.
+        ' No selection plus text that names no item means a new table. Only then can columns be
+        ' added, removed or reloaded.
         Dim newTable As Boolean = (CmbTableName.SelectedIndex < 0)
         Dim text As String = CmbTableName.Text
         If newTable AndAlso text.Length > 0 Then
-            Dim found As Integer = CmbTableName.FindString(text)
+            Dim found As Integer = CmbTableName.FindStringExact(text)
             If found > -1 Then
                 CmbTableName.SelectedIndex = found
                 newTable = False
@@ -306,7 +317,7 @@ Partial Friend Class ImportStep2
             Dim newTable As Boolean = (CmbTableName.SelectedIndex < 0)
             Dim text As String = CmbTableName.Text
             If newTable AndAlso text.Length > 0 Then
-                Dim found As Integer = CmbTableName.FindString(text)
+                Dim found As Integer = CmbTableName.FindStringExact(text)
                 If found > -1 Then newTable = False
             End If
             Return newTable
@@ -314,6 +325,8 @@ Partial Friend Class ImportStep2
     End Property
 
     Private Sub BtnReloadCols_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        ' With no header read yet there is nothing to reload.
+        If ImportCols Is Nothing Then Return
         LstImportCols.Items.Clear()
         ' This restores the header order and set of columns, dropping moves, additions and
         ' removals. Property edits remain, because the list holds the same objects.

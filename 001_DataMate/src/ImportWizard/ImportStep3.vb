@@ -17,6 +17,7 @@ Partial Class ImportStep3
     ''' missing file, shows as a warning and leaves the list partly filled.
     ''' </summary>
     Private Sub ImportStep3_ShowStep(ByVal sender As System.Object, ByVal e As TSWizards.ShowStepEventArgs)
+        Dim importer As FileImporter = Nothing
         Try
             Dim step1 As ImportStep1 = CType(Wizard.GetStep("ImportStep1"), ImportStep1)
             Dim step2 As ImportStep2 = CType(Wizard.GetStep("ImportStep2"), ImportStep2)
@@ -30,7 +31,6 @@ Partial Class ImportStep3
                 colHeaders.Add(ica.Name)
             Next
 
-            Dim importer As FileImporter
             If step1.FileType = FileTypeEnum.Delimited Then
                 importer = New DelimitedFileImporter(step1.FileName, cols, step1.DelimChar, step1.QuoteChar)
             Else
@@ -72,6 +72,8 @@ Partial Class ImportStep3
             Next
         Catch ex As Exception
             MessageBox.Show(Me, ex.Message, Nothing, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        Finally
+            If importer IsNot Nothing Then importer.Close()
         End Try
     End Sub
 

@@ -315,6 +315,9 @@ Friend Class ImportStep4
 
            arryData = delimImporter.ReadLine()
            If arryData Is Nothing Then Exit For
+           ' A short line gets Nothing for its missing fields, so they take the default or NULL
+           ' rather than the previous row's values.
+           If arryData.Length < arryColumns.Count Then ReDim Preserve arryData(arryColumns.Count - 1)
 
            Dim nColIndex As Integer = 0
            Dim nColData As Integer = 0
@@ -404,6 +407,7 @@ Friend Class ImportStep4
            ' Set after the first insert so the parameter list is built only once.
            bFirstRow = False
        Next nLines
+       delimImporter.Close()
    End Sub
 
    ''' <summary>
@@ -514,6 +518,7 @@ Friend Class ImportStep4
            command.ExecuteNonQuery()
            bFirstRow = False
        Next nLines
+       fixedImporter.Close()
 
    End Sub
 

@@ -785,18 +785,6 @@ Namespace My.Resources
             End Get
         End Property
 
-        Friend ReadOnly Property SQLWEB_HttpHost() As String
-            Get
-                Return ResourceManager.GetString("SQLWEB_HttpHost")
-            End Get
-        End Property
-
-        Friend ReadOnly Property SQLWEB_HttpsHost() As String
-            Get
-                Return ResourceManager.GetString("SQLWEB_HttpsHost")
-            End Get
-        End Property
-
         Friend ReadOnly Property SQLWEB_Provider() As String
             Get
                 Return ResourceManager.GetString("SQLWEB_Provider")

@@ -45,8 +45,9 @@ namespace SqlWeb
 		private DatabaseKind m_eDbServerType;
 
 		private bool m_bUseProxy;
+		private bool m_bSSL;
 		private License m_license = null;
-		private static string m_sSessionCookieTmp = null;
+		private string m_sSessionCookieTmp = null;
 	#endregion
 
 	/// <summary>
@@ -149,13 +150,16 @@ namespace SqlWeb
 	}
 
 	/// <summary>
-	/// Builds host/[path/]action plus .asp or .php from the server type; for example host "h", path
-	/// "p", action "sql" on PHP gives "h/p/sql.php". No scheme is added here.
+	/// Builds scheme://host:port/[path/]action plus .asp or .php from the server type; for example
+	/// host "h", port 80, path "p", action "sql" on PHP without SSL gives "http://h:80/p/sql.php".
 	/// </summary>
 	private string CreateUrl(string sAction)
 	{
 		StringBuilder sb = new StringBuilder();
+		sb.Append(m_bSSL ? "https://" : "http://");
 		sb.Append(m_sHost);
+		sb.Append(":");
+		sb.Append(m_nPort);
 		sb.Append("/");
 		if (!string.IsNullOrEmpty(m_sServerPath))
 		{
@@ -201,6 +205,7 @@ namespace SqlWeb
 
 		m_eServerType = eServerType;
 		m_bUseProxy = bUseProxy;
+		m_bSSL = bSSL;
 
 		Host = sHost;
 		ServerPath = sServerPath;
@@ -209,7 +214,7 @@ namespace SqlWeb
 		if (m_nPort < 0)
 			m_nPort = (bSSL ? 443 : DEF_PORT);
 
-		// Both the instance and the shared cookie are cleared so the next reply's Set-Cookie
+		// Both the cookie and its copy are cleared so the next reply's Set-Cookie
 		// starts a fresh session instead of reusing an older one.
 		m_sSessionCookie = m_sSessionCookieTmp = null ;
 
@@ -357,15 +362,14 @@ namespace SqlWeb
 		if (string.IsNullOrEmpty(m_sSessionCookie))
 			return false;
 
-		bool bConnected = false;
+		// A session cookie held counts as connected locally.
+		bool bConnected = true;
 		if (bCheckServer)
 		{
 			// We're connected locally, do a round trip to ensure we are still connected
 			string sUrl = CreateUrl("connect");
 			string sPost = "cmd=isconnected";
 			Reply r = SendHttpRequest(sUrl, sPost);
-			// When bCheckServer is false the result is always false, even with a session cookie
-			// held.
 			bConnected = (r.Result == 0);
 		}
 		
@@ -433,7 +437,8 @@ namespace SqlWeb
 			if (string.IsNullOrEmpty(m_sSessionCookie))
 			{
 				// A Session Cookie is SessionID, PHPSESSID
-				string sCookies = resp.Headers["set-cookie"];
+				// A reply without Set-Cookie leaves the session unset, as another cookie does.
+				string sCookies = resp.Headers["set-cookie"] ?? "";
 				string[] vsCookies = sCookies.Split(new char[]{';'});
 
 				string sSessionCookie;
@@ -448,8 +453,8 @@ namespace SqlWeb
 				if (0 == string.Compare(vsCookies[0], 0, sSessionCookie, 0, sSessionCookie.Length, true))
 					m_sSessionCookie = m_sSessionCookieTmp = vsCookies[0];
 			}
-			// The static copy is shared by all instances, so a connection without its own cookie
-			// picks up the one captured last by any instance.
+			// The copy belongs to this instance, so a connection never picks up another
+			// connection's session.
 			if (string.IsNullOrEmpty(m_sSessionCookie))
 				m_sSessionCookie = m_sSessionCookieTmp;
 
@@ -527,7 +532,7 @@ namespace SqlWeb
 							else if (sServer.Contains("access"))	   // Access/Jet Database
 								m_eDbServerType = DatabaseKind.Access;
 							else if (sServer.Contains("mysql"))
-								m_eDbServerType = DatabaseKind.Access;
+								m_eDbServerType = DatabaseKind.MySql;
 						}
 						break;
 					case "DISCONNECT":
