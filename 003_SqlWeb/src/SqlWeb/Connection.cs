@@ -22,6 +22,7 @@ namespace SqlWeb
 	{
 	#region data
 		private const int MIN_ROWS_FOR_DEMO = 10;
+		private const int MAX_SERVER_VERSION = 10;
 		private const int DEF_TIMEOUT = 30;
 		private const int MSECS_IN_SECONDS = 1000;
 		private const int DEF_PORT = 80;
@@ -511,7 +512,7 @@ namespace SqlWeb
 						// The version is scaled by ten to compare as an integer; for example "1.2"
 						// becomes 12.
 						m_nServerVersion = (int)(fVer * 10); // we will work with ints
-						if (m_nServerVersion > MIN_ROWS_FOR_DEMO)
+						if (m_nServerVersion > MAX_SERVER_VERSION)
 						    r.addError("The server files are a newer version, and SqlWeb Explorer may not work properly with it - you should upgrade ASAP.");
 
 						sResult = xtr.GetAttribute("database");
