@@ -11,14 +11,14 @@ Public Class SelectConnectionDlg
     ''' Nothing. With exactly one, that connection is used.
     ''' </summary>
     Friend Shared Function PickDestination(ByVal owner As IWin32Window) As DbConn
-        Dim qry1 As TreeNode = MainFrm.TheAppWnd.DbView.GetConnectionsNode()
+        Dim connsNode As TreeNode = MainFrm.TheAppWnd.DbView.GetConnectionsNode()
         Dim connDst As DbConn = Nothing
-        Dim nCount As Integer = qry1.Nodes.Count
+        Dim nCount As Integer = connsNode.Nodes.Count
         If nCount > 1 Then
 
             Dim connList As New List(Of DbConn)(nCount)
             Dim conNode As TreeNode
-            For Each conNode In qry1.Nodes
+            For Each conNode In connsNode.Nodes
                 connList.Add(TryCast(TryCast(conNode.Tag, NodeInfo).Tag, DbConn))
             Next conNode
 
@@ -30,7 +30,7 @@ Public Class SelectConnectionDlg
 
             connDst = dlg.SelectedConn
         Else
-            connDst = TryCast(TryCast(qry1.Nodes(0).Tag, NodeInfo).Tag, DbConn)
+            connDst = TryCast(TryCast(connsNode.Nodes(0).Tag, NodeInfo).Tag, DbConn)
         End If
         Return connDst
     End Function

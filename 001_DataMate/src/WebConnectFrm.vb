@@ -607,27 +607,27 @@ _e:
     )
         Try
             Dim rdb As RegDb = MainFrm.GetOpenRegDb()
-            Dim shutThisUp As Boolean = m_StartupCB.Checked
+            Dim showAtStartup As Boolean = m_StartupCB.Checked
             Dim rse As RegKeyEnum = rdb.OpenKey(RegKeyEnum.HKEY_CURRENT_CONFIG, My.Resources.REGPATH_Core, True)
             Dim d As Object = rdb.GetValue(rse, My.Resources.REGENTRY_StartupDialog)
             ' Writes only when the box is checked or a value already exists, so another dialog's
             ' startup setting is kept. Unchecking clears the setting only when it pointed here.
             ' Already WebConnection and checked means nothing to write.
-            If (shutThisUp OrElse (d IsNot Nothing)) Then
+            If (showAtStartup OrElse (d IsNot Nothing)) Then
                 Dim di As StartupDialog = StartupDialog.None
                 Dim v As Integer
 
                 If (d IsNot Nothing) Then
                     di = CType(d, StartupDialog)
                     If (di = StartupDialog.WebConnection) Then
-                        If (shutThisUp) Then
+                        If (showAtStartup) Then
                             Return
                         End If
                         di = StartupDialog.None
                     End If
                 End If
 
-                v = CInt((If(shutThisUp, StartupDialog.WebConnection, di)))
+                v = CInt((If(showAtStartup, StartupDialog.WebConnection, di)))
                 rdb.SetValue(rse, My.Resources.REGENTRY_StartupDialog, RegDataTypeEnum.REG_DWORD, False, v)
 
             End If

@@ -65,7 +65,7 @@ End Class
     Friend EditableCopy As CopyTableColumnAttributes
     Friend AvailableCols() As ColumnAttributes
 
-    Private ___Import As Boolean
+    Private _bImport As Boolean
 
     Friend Sub New(ByVal sName As String, ByVal dbTypes() As String)
         MyBase.New(sName, dbTypes)
@@ -111,10 +111,10 @@ End Class
         Description("Import Column")> _
         Public Property Import() As Boolean
         Get
-            Import = ___Import
+            Import = _bImport
         End Get
         Set(ByVal Value As Boolean)
-            ___Import = Value
+            _bImport = Value
         End Set
     End Property
 
