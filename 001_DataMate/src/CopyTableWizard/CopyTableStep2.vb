@@ -1,6 +1,6 @@
 Imports TSWizards
 Imports System.ComponentModel
-Imports SqlWeb.Data
+Imports SqlWeb
 
 Namespace CopyTableWizard
 	Partial Friend Class CopyTableStep2

@@ -1,5 +1,5 @@
 Imports System.ComponentModel
-Imports DataMate.Utils
+Imports Utils
 
 Namespace ExportWizard
 Friend Class ExportStep2

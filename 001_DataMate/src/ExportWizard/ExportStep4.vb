@@ -167,7 +167,7 @@ Friend Class ExportStep4
             ElseIf eEncoding = EncodingEnum.UTF16BE Then
                 encod = New UnicodeEncoding(True, False)
             ElseIf eEncoding = EncodingEnum.ASCII Then
-                encod = encod.ASCII
+                encod = Encoding.ASCII
             ElseIf eEncoding = EncodingEnum.CodePage Then
                 encod = Encoding.GetEncoding(settings.CodePage)
             End If
